@@ -1,0 +1,108 @@
+Imports OpenNETCF.Desktop.Communication
+Imports OpenNETCF.Desktop
+Imports System.Management
+
+Public Class Options
+
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.Close()
+    End Sub
+
+
+    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Close()
+    End Sub
+    ''' <summary>
+    ''' Rebuilds the location list from the device root and always adds "Device Memory"; with no
+    ''' device connected the box is disabled instead.
+    ''' </summary>
+    Public Sub findstorage()
+
+        If myrapi.DevicePresent Then
+            Dim fileattrib As Integer
+
+            Dim temformatext As String
+
+            Try
+                Dim filepathstring As String = ""
+                If chdevicelocation.Text = "" Then
+                Else
+                    filepathstring = chdevicelocation.Text
+                End If
+                chdevicelocation.Items.Clear()
+                Dim p As String = "*"
+                Dim enumOfFiles As OpenNETCF.Desktop.Communication.FileList = myrapi.EnumFiles(p)
+                Dim numberOfFiles As Integer = enumOfFiles.Count
+                For n As Integer = 0 To numberOfFiles - 1
+                    fileattrib = CInt(enumOfFiles.Item(n).FileAttributes)
+                    ' Only entries whose attribute value is exactly 272 are listed, each with a
+                    ' trailing backslash; any other attribute combination is skipped.
+                    If CInt(enumOfFiles.Item(n).FileAttributes) = 272 Then
+                        temformatext = enumOfFiles.Item(n).FileName
+                        chdevicelocation.Items.Add(temformatext & "\")
+                    End If
+                Next n
+                Try
+                    chdevicelocation.Items.Add("Device Memory")
+                    If filepathstring Is Nothing Then
+                        chdevicelocation.Text = "Device Memory"
+                    Else
+                        chdevicelocation.Text = ""
+                    End If
+                Catch ex As Exception
+                    chdevicelocation.SelectedIndex = 0
+                End Try
+            Catch ex As Exception
+                ' Catch the exception
+            End Try
+
+            ' An empty selection falls back to "Device Memory".
+            If chdevicelocation.Text = "" Then
+                chdevicelocation.Text = "Device Memory"
+            End If
+        Else
+            chdevicelocation.Enabled = False
+        End If
+    End Sub
+
+    Private Sub Options_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+
+        ' Stores 0 for unchecked and 1 for checked.
+        showdeleteconfirmation = (CInt(chshowdelete.CheckState))
+        themeoverwrite = (CInt(chthemeoverwrite.CheckState))
+
+        ' A disabled box means no device, so the saved devicepath is kept unchanged.
+        If chdevicelocation.Enabled Then
+            devicepath = chdevicelocation.Text
+        End If
+
+        ' Runs after the settings above are copied, so the saved values are this dialog's.
+        Form1.savesettings()
+
+    End Sub
+
+    Private Sub Options_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+        Label4.Text = Application.ProductVersion
+
+        Try
+            ' Fills the list first so the saved devicepath set below can match an entry.
+            findstorage()
+        Catch ex As Exception
+            '' Catch the exception
+        End Try
+
+        chshowdelete.Checked = CInt(showdeleteconfirmation)
+        chthemeoverwrite.Checked = CInt(themeoverwrite)
+        If chdevicelocation.Enabled Then
+            chdevicelocation.Text = devicepath
+        End If
+
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        System.Diagnostics.Process.Start("http://www.lymadesign.com/Upgrades/pocketthemeorganizerv3.htm")
+    End Sub
+End Class
