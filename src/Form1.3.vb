@@ -232,9 +232,9 @@ Partial Public Class Form1
             End If
         Next
         If Not themeusesstartimage() Then
-            todayimage = New Bitmap(datapath & "\" & tdyimage)
+            todayimage = New Bitmap(IO.Path.Combine(datapath, tdyimage))
         Else
-            todayimage = New Bitmap(datapath & "\" & startimage)
+            todayimage = New Bitmap(IO.Path.Combine(datapath, startimage))
         End If
     End Sub
     ''' <summary>

@@ -103,6 +103,52 @@ Partial Public Class Form1
         Return i
     End Function
     ''' <summary>
+    ''' Draws the selected theme as the phone's Today screen: the wallpaper under the title bar and
+    ''' the soft-key bar in the theme's bar colours, a few Today items in its text colours, and
+    ''' the reflection in PictureBox1.
+    ''' </summary>
+    Public Sub drawtheme()
+        lbthemetype.Text = getthemetype(todayimage.Width, todayimage.Height).ToString & " Theme (" & Numeric2Bytes(themesize) & ")"
+        showcorrectsize()
+        devwidth = pbtheme.Width
+        devheight = pbtheme.Height
+        Dim preview As Bitmap = gettodaycrop(ResizeBitmap(todayimage, devwidth, devheight))
+        Dim gx As Graphics = Graphics.FromImage(preview)
+        topbar = New Rectangle(0, 0, devwidth, 26)
+        bottombar = New Rectangle(0, devheight - 26, devwidth, 26)
+        ' A theme without a flat bar colour gets the WM6 gradient bar of that colour.
+        If gradienttop Then
+            createWM6gradientbar(gx, colorcollection(cols.solidtopbar), topbar)
+        Else
+            gx.FillRectangle(New SolidBrush(colorcollection(cols.solidtopbar)), topbar)
+        End If
+        If gradientbottom Then
+            createWM6gradientbar(gx, colorcollection(cols.solidbottombar), bottombar)
+        Else
+            gx.FillRectangle(New SolidBrush(colorcollection(cols.solidbottombar)), bottombar)
+        End If
+        mtext = New Font("Tahoma", 8.25!)
+        Dim barbrush As New SolidBrush(colorcollection(cols.bottombartext))
+        gx.DrawString("Start", mtext, barbrush, 6, 6)
+        gx.DrawString("Calendar", mtext, barbrush, 6, devheight - 20)
+        gx.DrawString("Contacts", mtext, barbrush, New RectangleF(0, devheight - 20, devwidth - 6, 20), New StringFormat With {.Alignment = StringAlignment.Far})
+        ' The second Today item is drawn as the highlighted one.
+        Dim items() As String = {Today.ToLongDateString, "Tap here to set owner information", "No upcoming appointments", "No unread messages", "No tasks"}
+        For i As Integer = 0 To items.Length - 1
+            Dim row As New Rectangle(0, 30 + i * 20, devwidth, 20)
+            If i = 1 Then
+                gx.FillRectangle(New SolidBrush(colorcollection(cols.todayhighlighteditem)), row)
+                gx.DrawString(items(i), mtext, New SolidBrush(colorcollection(cols.todayhighlightedtext)), 6, row.Y + 3)
+            Else
+                gx.DrawString(items(i), mtext, New SolidBrush(colorcollection(cols.todayscreentext)), 6, row.Y + 3)
+            End If
+        Next
+        gx.Dispose()
+        pbtheme.Image = preview
+        PictureBox1.Image = turned(preview)
+        PictureBox1.Location = New Point(pbtheme.Left, pbtheme.Bottom)
+    End Sub
+    ''' <summary>
     ''' Reads the first six characters as RRGGBB with no leading '#', e.g. "FF8000" gives 255, 128,
     ''' 0.
     ''' </summary>
@@ -145,14 +191,14 @@ Partial Public Class Form1
         End If
         System.GC.Collect()
     End Sub
-    Private Sub Form1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Click
         pnview.Visible = False
     End Sub
 
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         savesettings()
     End Sub
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Settings load first because datapath is used right after.
         loadsettings()
         Directory.CreateDirectory(datapath)

@@ -411,7 +411,7 @@ Partial Public Class Form1
         Next
     End Sub
 
-    Private Sub tbthemecount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tbthemecount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbthemecount.Click
         If deviceshowing = True Then Exit Sub
         MsgBox(fb1.SelectedPath)
     End Sub

@@ -8,6 +8,10 @@ Imports System.text.RegularExpressions
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         ' Components are released only on an explicit Dispose. When called from the finalizer,
         ' managed objects may already be gone, so they are left alone.
@@ -71,10 +75,10 @@ Partial Public Class Form1
     Dim wm5color As Color
     Dim todayimage As Image
     Dim colorsloaded As Boolean
-    Dim mycolors As Collection
+    Dim mycolors As New Collection
     Dim drawn As Boolean
-    Dim colorcollection() As Color
-    Dim datapath As String
+    Dim colorcollection(19) As Color
+    Dim datapath As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath, Path.GetRandomFileName)).FullName
     Dim mtext As Font
     Dim lastbrowsed As String
     Dim topbar As Rectangle
