@@ -38,7 +38,7 @@ Namespace OpenNETCF.Desktop.Communication
     End Structure
 
     Public Class RAPI
-        Private isconnected As Boolean
+        Private connectedroot As String
 
         Friend Shared ReadOnly Property Root() As String
             Get
@@ -83,12 +83,12 @@ Namespace OpenNETCF.Desktop.Communication
 
         Public ReadOnly Property Connected() As Boolean
             Get
-                Return isconnected AndAlso DevicePresent
+                Return DevicePresent AndAlso connectedroot = Root
             End Get
         End Property
 
         ''' <summary>
-        ''' Connects and, as ActiveSync does on the desktop, records the device's type under
+        ''' Connects to the device folder that RAPI_DEVICE names now and, as ActiveSync does on the desktop, records the device's type under
         ''' HKEY_CURRENT_USER\Software\Microsoft\Windows CE Services.
         ''' </summary>
         Public Sub Connect()
@@ -96,7 +96,7 @@ Namespace OpenNETCF.Desktop.Communication
             Dim services As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows CE Services")
             services.SetValue("DeviceType", State("DeviceType"))
             services.Close()
-            isconnected = True
+            connectedroot = Root
         End Sub
 
         Public Function DeviceFileExists(ByVal remotefile As String) As Boolean

@@ -1,0 +1,111 @@
+Imports System.Text
+Imports Theme_Organizer
+
+''' <summary>
+''' Sample themes built as ../shared/theme-format.md describes them and packed with Debian's gcab,
+''' device folders laid out as the README says, and the program's main window.
+''' </summary>
+Public Module Samples
+    Public ReadOnly DefaultFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "My Device Themes")
+
+    Public Function Rgb(ByVal r As Byte, ByVal g As Byte, ByVal b As Byte) As Byte()
+        Return New Byte() {r, g, b, 0}
+    End Function
+
+    ''' <summary>
+    ''' Writes name.tsk into folder: a Today wallpaper (navy) and a Start wallpaper (dark red) of the
+    ''' given size, and, unless left out, the install file with the given registry values.
+    ''' </summary>
+    Public Function Theme(ByVal folder As String, ByVal name As String, Optional ByVal values As Dictionary(Of String, Byte()) = Nothing, Optional ByVal width As Integer = 240, Optional ByVal height As Integer = 320, Optional ByVal withinstallfile As Boolean = True) As String
+        Dim work As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath, Path.GetRandomFileName)).FullName
+        Dim parts As New List(Of String)
+        For Each wallpaper In {Color.Navy, Color.DarkRed}
+            parts.Add(Path.Combine(work, "theme.00" & (parts.Count + 1)))
+            Using image As New Bitmap(width, height), g As Graphics = Graphics.FromImage(image)
+                g.Clear(wallpaper)
+                image.Save(parts.Last, Imaging.ImageFormat.Png)
+            End Using
+        Next
+        If withinstallfile Then
+            parts.Add(Path.Combine(work, "LDTHEM~1.000"))
+            File.WriteAllBytes(parts.Last, InstallFile({"tdywater.jpg", "stwater.jpg"}, If(values, New Dictionary(Of String, Byte()))))
+        End If
+        Directory.CreateDirectory(folder)
+        Dim tsk As String = Path.Combine(folder, name & ".tsk")
+        Dim gcab As Process = Process.Start(New ProcessStartInfo("gcab", "-c -n """ & tsk & """ """ & String.Join(""" """, parts) & """") With {.UseShellExecute = False})
+        gcab.WaitForExit()
+        Directory.Delete(work, True)
+        Return tsk
+    End Function
+
+    Private Function InstallFile(ByVal names As String(), ByVal values As Dictionary(Of String, Byte())) As Byte()
+        Dim files As New MemoryStream, keys As New MemoryStream
+        Dim filewriter As New BinaryWriter(files), keywriter As New BinaryWriter(keys)
+        For i As Short = 0 To CShort(names.Length - 1)
+            filewriter.Write(CShort(i + 1)) : filewriter.Write(0S) : filewriter.Write(0S) : filewriter.Write(0)
+            filewriter.Write(CShort(names(i).Length + 1)) : filewriter.Write(Encoding.ASCII.GetBytes(names(i) & vbNullChar))
+        Next
+        Dim keynumber As Short = 0
+        For Each value In values
+            ' Type bytes (1,0): binary, kept as its data bytes.
+            Dim data As Byte() = Encoding.ASCII.GetBytes(value.Key & vbNullChar).Concat(value.Value).ToArray
+            keywriter.Write(keynumber) : keywriter.Write(0S) : keywriter.Write(0S) : keywriter.Write(New Byte() {1, 0, 0, 0})
+            keywriter.Write(CShort(data.Length)) : keywriter.Write(data)
+            keynumber += 1S
+        Next
+        Dim header As New MemoryStream, writer As New BinaryWriter(header)
+        writer.Write(Encoding.ASCII.GetBytes("MSCE"))
+        For i As Integer = 1 To 11 : writer.Write(0) : Next
+        For Each count As Short In {0S, 0S, CShort(names.Length), 0S, keynumber, 0S} : writer.Write(count) : Next
+        For Each offset As Integer In {100, 100, 100, 100, CInt(100 + files.Length), 100} : writer.Write(offset) : Next
+        For i As Integer = 1 To 8 : writer.Write(0S) : Next
+        writer.Write(files.ToArray) : writer.Write(keys.ToArray)
+        Return header.ToArray
+    End Function
+
+    ''' <summary>
+    ''' Lays out a device folder in a temporary folder and points RAPI_DEVICE at it.
+    ''' </summary>
+    Public Function Device(Optional ByVal devicetype As String = "PocketPC", Optional ByVal storesize As Integer = 50000000, Optional ByVal colorkey As Boolean = True) As String
+        Dim root As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath, Path.GetRandomFileName)).FullName
+        Directory.CreateDirectory(Path.Combine(root, "My Documents"))
+        Directory.CreateDirectory(Path.Combine(root, "Storage Card"))
+        Directory.CreateDirectory(Path.Combine(root, "Windows"))
+        File.WriteAllText(Path.Combine(root, "Windows", "tdywater_old.jpg"), "old")
+        File.WriteAllText(Path.Combine(root, "Windows", "stwater_old.jpg"), "old")
+        File.WriteAllLines(Path.Combine(root, "device.txt"), {"DeviceType=" & devicetype, "ACLineStatus=1", "BatteryLifePercent=76", "AvailPhys=3145728", "StoreSize=" & storesize, "StorageCards=Storage Card"})
+        If colorkey Then File.WriteAllLines(Path.Combine(root, "registry.txt"), {"[HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Color]", "4=dword:1"})
+        Environment.SetEnvironmentVariable("RAPI_DEVICE", root)
+        Return root
+    End Function
+
+    ''' <summary>
+    ''' Shows the program's main window, the default instance of Form1 that the application
+    ''' framework starts, with the confirmations that the code reads set as given.
+    ''' </summary>
+    Private shown As Form1
+
+    Public Function MainWindow(Optional ByVal showdeleteconfirmation As Boolean = False, Optional ByVal themeoverwrite As Boolean = False) As Form1
+        StartUpTest.showdeleteconfirmation = showdeleteconfirmation
+        SaveSetting("Theme Organizer 3", "Settings", "themeoverwrite", CStr(themeoverwrite))
+        shown = Global.Theme_Organizer.My.MyProject.Forms.Form1
+        shown.Show()
+        Windows.Forms.Application.DoEvents()
+        Return shown
+    End Function
+
+    ''' <summary>
+    ''' After a test: closes the main window, empties the default folder, unplugs the device and
+    ''' forgets the saved settings.
+    ''' </summary>
+    Public Sub Reset()
+        If shown IsNot Nothing Then shown.Close()
+        shown = Nothing
+        If Directory.Exists(DefaultFolder) Then Directory.Delete(DefaultFolder, True)
+        Environment.SetEnvironmentVariable("RAPI_DEVICE", Nothing)
+        Try
+            DeleteSetting("Theme Organizer 3")
+        Catch ex As ArgumentException
+        End Try
+    End Sub
+End Module
