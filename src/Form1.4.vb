@@ -556,7 +556,7 @@ MessageBoxDefaultButton.Button1)
         loadingthemes = True
         listpc.Items.Clear()
         Dim f As FileList
-        Dim devtasks As String = devicepath & "*.tsk"
+        Dim devtasks As String = devicepath & "\*.tsk"
         If devicepath = "Device Memory" Then
             devtasks = "My Documents\*.tsk"
         End If

@@ -51,7 +51,7 @@ Namespace OpenNETCF.Desktop.Communication
         ''' skipped and each segment matches an existing entry whatever its case.
         ''' </summary>
         Friend Shared Function LocalPath(ByVal devicepath As String) As String
-            Dim full As String = Root
+            Dim full As String = If(Root, "")
             For Each part As String In devicepath.Split("\"c)
                 If part = "" Then Continue For
                 Dim found As String = Nothing

@@ -1,4 +1,5 @@
 Imports System.Text
+Imports System.Windows.Forms
 Imports Theme_Organizer
 
 ''' <summary>
@@ -93,6 +94,30 @@ Public Module Samples
         Windows.Forms.Application.DoEvents()
         Return shown
     End Function
+
+    ''' <summary>
+    ''' Clicks a toolbar item: the toolbar raises ItemClicked for it, as a mouse click does.
+    ''' </summary>
+    Public Sub Click(ByVal item As ToolStripItem)
+        GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(item.Owner, {New ToolStripItemClickedEventArgs(item)})
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next modal window of the given type as a user would: the answer runs on each
+    ''' timer tick while that window is open, until it returns True.
+    ''' </summary>
+    Public Sub Answer(ByVal typename As String, ByVal answerer As Func(Of Form, Boolean))
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   For Each open As Form In Windows.Forms.Application.OpenForms
+                                       If open.GetType.Name = typename AndAlso open.Visible Then
+                                           If answerer(open) Then timer.Stop()
+                                           Exit For
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+    End Sub
 
     ''' <summary>
     ''' After a test: closes the main window, empties the default folder, unplugs the device and
