@@ -8,7 +8,7 @@ Partial Public Class Form1
         Dim di1 As System.IO.DirectoryInfo
         Dim foldername As String
         ' The result keeps the leading backslash; for example, "C:\Themes\Dark" gives "\Dark".
-        foldername = fb1.SelectedPath.Substring(fb1.SelectedPath.LastIndexOfAny("\"))
+        foldername = fb1.SelectedPath.Substring(fb1.SelectedPath.LastIndexOfAny("\/"))
         di1 = New System.IO.DirectoryInfo(fb1.SelectedPath)
 
         If System.IO.Directory.Exists(fb1.SelectedPath) = False Then System.IO.Directory.CreateDirectory(fb1.SelectedPath)
@@ -16,7 +16,7 @@ Partial Public Class Form1
         For Each fi1 In di1.GetFiles("*.tsk")
             listpc.Items.Add(fi1.Name, False)
         Next
-        foldername = fb1.SelectedPath.Substring(fb1.SelectedPath.LastIndexOfAny("\"))
+        foldername = fb1.SelectedPath.Substring(fb1.SelectedPath.LastIndexOfAny("\/"))
         listpc.Focus()
         If listpc.Items.Count > 0 Then
             CopyThemeToolStripMenuItem.Enabled = True

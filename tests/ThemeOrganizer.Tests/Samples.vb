@@ -96,11 +96,25 @@ Public Module Samples
     End Function
 
     ''' <summary>
+    ''' Raises an event of a control as Windows Forms does, through its On... method.
+    ''' </summary>
+    Public Sub Raise(ByVal target As Object, ByVal method As String, ByVal args As EventArgs)
+        target.GetType.GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {args})
+    End Sub
+
+    ''' <summary>
     ''' Clicks a toolbar item: the toolbar raises ItemClicked for it, as a mouse click does.
     ''' </summary>
     Public Sub Click(ByVal item As ToolStripItem)
-        GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(item.Owner, {New ToolStripItemClickedEventArgs(item)})
+        Raise(item.Owner, "OnItemClicked", New ToolStripItemClickedEventArgs(item))
     End Sub
+
+    ''' <summary>
+    ''' The text of an open message box.
+    ''' </summary>
+    Public Function MessageText(ByVal box As Form) As String
+        Return CStr(box.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
+    End Function
 
     ''' <summary>
     ''' Answers the next modal window of the given type as a user would: the answer runs on each
