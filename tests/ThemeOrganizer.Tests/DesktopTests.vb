@@ -7,9 +7,15 @@ Imports Theme_Organizer
 Public Class DesktopTests
     Implements IDisposable
 
-    Private Shared Sub AnswerYes()
+    Private said As String
+
+    ''' <summary>
+    ''' Closes the next message box, keeping its text in said.
+    ''' </summary>
+    Private Sub NoteTheMessage()
         Answer("MessageBoxForm", Function(box)
-                                     box.DialogResult = DialogResult.Yes
+                                     said = MessageText(box)
+                                     box.Close()
                                      Return True
                                  End Function)
     End Sub
@@ -85,12 +91,7 @@ Public Class DesktopTests
     Public Sub DeleteCheckedThemesWithNoneCheckedSaysSo()
         Samples.Theme(DefaultFolder, "One")
         Dim form As Form1 = MainWindow()
-        Dim said As String = Nothing
-        Answer("MessageBoxForm", Function(box)
-                                     said = MessageText(box)
-                                     box.Close()
-                                     Return True
-                                 End Function)
+        NoteTheMessage()
         form.DeleteCheckedThemesToolStripMenuItem.PerformClick()
         Assert.Equal("No Themes are checked!", said)
         Assert.True(File.Exists(Path.Combine(DefaultFolder, "One.tsk")))
@@ -110,12 +111,7 @@ Public Class DesktopTests
     <Fact>
     Public Sub CountLabelShowsTheFolderAndAFormClickClosesTheViewPanel()
         Dim form As Form1 = MainWindow()
-        Dim said As String = Nothing
-        Answer("MessageBoxForm", Function(box)
-                                     said = MessageText(box)
-                                     box.Close()
-                                     Return True
-                                 End Function)
+        NoteTheMessage()
         Raise(form.tbthemecount, "OnClick", EventArgs.Empty)
         Assert.Equal(form.fb1.SelectedPath, said)
         Click(form.tsview)

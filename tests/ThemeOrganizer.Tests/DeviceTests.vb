@@ -109,10 +109,7 @@ Public Class DeviceTests
         form.DeleteThemeToolStripMenuItem.PerformClick()
         Assert.False(File.Exists(Path.Combine(device, "My Documents", "First.tsk")))
         form.listpc.SetItemChecked(1, True)
-        Answer("MessageBoxForm", Function(box)
-                                     box.DialogResult = DialogResult.Yes
-                                     Return True
-                                 End Function)
+        AnswerYes()
         form.DeleteCheckedThemesToolStripMenuItem.PerformClick()
         Assert.Equal({"Second.tsk"}, form.listpc.Items.Cast(Of String))
         Assert.Equal({"Second.tsk"}, Directory.GetFiles(Path.Combine(device, "My Documents")).Select(AddressOf Path.GetFileName))

@@ -133,6 +133,13 @@ Public Module Samples
         timer.Start()
     End Sub
 
+    Public Sub AnswerYes()
+        Answer("MessageBoxForm", Function(box)
+                                     box.DialogResult = DialogResult.Yes
+                                     Return True
+                                 End Function)
+    End Sub
+
     ''' <summary>
     ''' After a test: closes the main window, empties the default folder, unplugs the device and
     ''' forgets the saved settings.
