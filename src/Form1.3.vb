@@ -127,10 +127,10 @@ Partial Public Class Form1
             getthemevalues()
             removeatts(getfilenamebyindex(".000"))
             Dim j As Integer
-            ' Extension ".00" & j pairs with themeimages(j); for example, j = 2 copies the .002
-            ' file under the name stored in themeimages(2).
+            ' Extension "." & j in three digits pairs with themeimages(j); for example, j = 2 copies
+            ' the .002 file under the name stored in themeimages(2), and j = 12 the .012 file.
             For j = 1 To filecount
-                System.IO.File.Copy(getfilenamebyindex(".00" & j), datapath & "\" & themeimages(j), True)
+                System.IO.File.Copy(getfilenamebyindex("." & Format(j, "000")), datapath & "\" & themeimages(j), True)
             Next
             extractcolors()
             extractwallpaper()
@@ -243,7 +243,7 @@ Partial Public Class Form1
     Public Function getthemetype(ByVal w As Integer, ByVal h As Integer) As themetype
         If w <= 320 And h <= 320 Then
             If themeisvga() Then
-                currentthemetype = themetype.QVGA
+                currentthemetype = themetype.VGA
                 Return themetype.VGA
             End If
             currentthemetype = themetype.QVGA

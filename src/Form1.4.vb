@@ -86,6 +86,7 @@ Partial Public Class Form1
             Dim bitmp As New Bitmap(img.Width, img.Height)
             Dim g As Graphics = Graphics.FromImage(bitmp)
             g.DrawImage(img, New Rectangle(0, 26, bitmp.Width, bitmp.Height), New Rectangle(0, 0, bitmp.Width, bitmp.Height), GraphicsUnit.Pixel)
+            g.Dispose()
             Return bitmp
         Else
             Return img
@@ -270,7 +271,6 @@ Partial Public Class Form1
             lbcopied.ForeColor = Color.Red
             MsgBox("ERROR: Themes not copied")
             lbcopied.Text = "Error copying!"
-            normalcursor()
             ' On failure the apply step is skipped, but the cursor and label are still updated
             ' below.
             GoTo setit
@@ -299,7 +299,7 @@ setit:
             Dim regi As CERegistryKey
             ' Skin is written before the colour values are cleared. If a later step throws, the
             ' function returns False with Skin already changed.
-            regi = OpenNETCF.Desktop.Communication.CERegistry.CurrentUser.CreateSubKey("Software\\Microsoft\\Today")
+            regi = OpenNETCF.Desktop.Communication.CERegistry.CurrentUser.CreateSubKey("Software\Microsoft\Today")
             regi.SetValue("Skin", theme)
             ' Passing False makes each delete do nothing when the value is absent.
             regi.DeleteValue("DPI", False)
@@ -311,7 +311,7 @@ setit:
                 Dim regKey As OpenNETCF.Desktop.Communication.CERegistryKey
                 ' This key may not exist. The inner Try lets a missing key be skipped without
                 ' failing the install.
-                regKey = OpenNETCF.Desktop.Communication.CERegistry.LocalMachine.OpenSubKey("SOFTWARE\\Apps\\Windows MinedexTheme", True)
+                regKey = OpenNETCF.Desktop.Communication.CERegistry.LocalMachine.OpenSubKey("SOFTWARE\Apps\Windows MinedexTheme", True)
                 regKey.DeleteValue("Instl", False)
                 regKey.Close()
             Catch ex As Exception
@@ -514,6 +514,7 @@ MessageBoxDefaultButton.Button1)
 
         If connect() = False Then
             noconnection()
+            Exit Sub
         End If
         Cursor.Current = Cursors.WaitCursor
         Cursor.Show()
@@ -636,7 +637,7 @@ MessageBoxDefaultButton.Button2)
             End Try
             selectmobiletheme()
         Catch ex As Exception
-
+            MsgBox("Error deleting the Theme " & listpc.SelectedItem)
         End Try
         Cursor.Current = Cursors.Default
     End Sub
@@ -748,16 +749,20 @@ MessageBoxDefaultButton.Button2)
         Dim rTR = New Rectangle(CInt(rect.Width / 2), rect.Y, CInt(rect.Width / 2), CInt(rect.Height / 2))
         grBrushes = New LinearGradientBrush(rTR, getverylight(col), getdarkest(col), LinearGradientMode.ForwardDiagonal)
         gx.FillRectangle(grBrushes, rTR)
+        grBrushes.Dispose()
         Dim rTL = New Rectangle(rect.X, rect.Y, CInt(rect.Width / 2 + 1), CInt(rect.Height / 2))
         grBrushes = New LinearGradientBrush(rTL, getverylight(col), getdarkest(col), LinearGradientMode.BackwardDiagonal)
         gx.FillRectangle(grBrushes, rTL)
+        grBrushes.Dispose()
 
         Dim rBL = New Rectangle(rect.X, CInt(rect.Y + rect.Height / 2), CInt(rect.Width / 2 + 1), CInt(rect.Height / 2))
         grBrushes = New LinearGradientBrush(rBL, getdarkest(col), getLighterColor(col), LinearGradientMode.ForwardDiagonal)
         gx.FillRectangle(grBrushes, rBL)
+        grBrushes.Dispose()
 
-        Dim rBR = New Rectangle(CInt(rect.Width / 2 - 1), CInt(rect.Y + rect.Height / 2), CInt(rect.Width / 2 - 1), CInt(rect.Height / 2))
+        Dim rBR = New Rectangle(CInt(rect.Width / 2 - 1), CInt(rect.Y + rect.Height / 2), CInt(rect.Width / 2 + 1), CInt(rect.Height / 2))
         grBrushes = New LinearGradientBrush(rBR, getdarkest(col), getLighterColor(col), LinearGradientMode.BackwardDiagonal)
         gx.FillRectangle(grBrushes, rBR)
+        grBrushes.Dispose()
     End Sub
 End Class

@@ -64,9 +64,9 @@ Partial Public Class Form1
         Dim returncolorstring As String
 
         ' GetHue also returns 0 for grays, so a zero hue is only treated as a colour when
-        ' saturation is full.
+        ' there is some saturation.
         If theindex = 0 Then
-            If thecolor.GetSaturation.ToString = 1 Then
+            If thecolor.GetSaturation > 0 Then
                 returncolorstring = mycolors(theindex + 1)
                 grayscale = False
                 huenumber = theindex + 1
@@ -111,13 +111,13 @@ Partial Public Class Form1
         colorcollection(10) = darkercolor
         colorcollection(12) = Color.White
         colorcollection(13) = wm5col
-        colorcollection(14) = getverylight(wm5color)
+        colorcollection(14) = getverylight(wm5col)
         colorcollection(15) = Color.White
         colorcollection(18) = lightercolor
-        colorcollection(19) = wm5color
-        colorcollection(6) = getdarkercolor(wm5color)
-        colorcollection(16) = wm5color
-        colorcollection(17) = wm5color
+        colorcollection(19) = wm5col
+        colorcollection(6) = getdarkercolor(wm5col)
+        colorcollection(16) = wm5col
+        colorcollection(17) = wm5col
 
     End Sub
     ''' <summary>
@@ -138,6 +138,8 @@ Partial Public Class Form1
         Dim p As Pen = New Pen(Color.Black)
 
         gx.DrawRectangle(p, myrec)
+        p.Dispose()
+        gx.Dispose()
         wm5color = Color.DarkGray
     End Sub
 #End Region

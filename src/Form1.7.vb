@@ -81,7 +81,10 @@ Partial Public Class Form1
         Dim gg As Graphics = Graphics.FromImage(myturnedbmp)
 
         Dim rect As New Rectangle(0, 0, bmp.Width, bmp.Height)
-        gg.FillRectangle(New SolidBrush(Color.FromArgb(190, 0, 0, 0)), rect)
+        Dim shade As New SolidBrush(Color.FromArgb(190, 0, 0, 0))
+        gg.FillRectangle(shade, rect)
+        shade.Dispose()
+        gg.Dispose()
         ' Rotate180FlipX mirrors top to bottom, so the half kept below is the original's lower
         ' half, upside down.
         myturnedbmp.RotateFlip(RotateFlipType.Rotate180FlipX)
@@ -98,6 +101,7 @@ Partial Public Class Form1
         ' vanishes downward.
         Dim b As New LinearGradientBrush(rect, Color.Transparent, Color.Black, LinearGradientMode.Vertical)
         gg.FillRectangle(b, rect)
+        b.Dispose()
 
 
         myturnedbmp.Dispose()
@@ -342,7 +346,7 @@ Partial Public Class Form1
             gradientbottom = True
         End If
 
-        If Not getregval("Color_TitleFlatCenter") = Nothing Then
+        If Not getregval("Color_TitleFlatCenter") = Nothing OrElse Not getregval("Color_TitleFlat") = Nothing Then
             gradienttop = False
             colorcollection(16) = getregval("Color_TitleFlatCenter")
             If Not getregval("Color_TitleFlat") = Nothing Then colorcollection(16) = getregval("Color_TitleFlat")
@@ -442,9 +446,7 @@ Partial Public Class Form1
                     Case regflagtype.dwordinteger
                         valuefound = bw.ReadBytes(valuelength - (endofstringindex + 1))
                     Case regflagtype.singlestring
-                        ' BinaryReader.ReadString reads its own length prefix, so here the stream
-                        ' stops where that string ends, not at the record end computed above.
-                        valuefound = bw.ReadString
+                        valuefound = bytetostring(bw.ReadBytes(valuelength - (endofstringindex + 1)))
                     Case regflagtype.stringarray
                         valuefound = bw.ReadBytes(valuelength - (endofstringindex + 1))
                 End Select
@@ -583,31 +585,34 @@ Partial Public Class Form1
         Dim defaultmscpath As String = datapath & "\msc.temp"
 
         themefilestream = New FileStream(defaultmscpath, FileMode.Open, FileAccess.Read)
-        themefilestream.Position = 0
-        ReDim themetotalbytes(themefilestream.Length)
-        bw = New BinaryReader(themefilestream)
-        readallbytes()
-        themefilestream.Read(themetotalbytes, 0, themefilestream.Length)
+        Try
+            themefilestream.Position = 0
+            ReDim themetotalbytes(themefilestream.Length)
+            bw = New BinaryReader(themefilestream)
+            readallbytes()
+            themefilestream.Read(themetotalbytes, 0, themefilestream.Length)
 
-        ' Arrays get count+1 slots because getstrings, getdirectories and getreghives fill slots 1
-        ' to count, leaving slot 0 as Nothing.
-        ReDim dirstrings(dircount)
-        ReDim themeimages(filecount)
-        ReDim regkeys(keycount)
-        ReDim regvalues(keycount)
-        ReDim themehhives(hivecount)
-        ReDim themestrings(stringcount)
+            ' Arrays get count+1 slots because getstrings, getdirectories and getreghives fill slots 1
+            ' to count, leaving slot 0 as Nothing.
+            ReDim dirstrings(dircount)
+            ReDim themeimages(filecount)
+            ReDim regkeys(keycount)
+            ReDim regvalues(keycount)
+            ReDim themehhives(hivecount)
+            ReDim themestrings(stringcount)
 
-        Dim themeapplicationname As String = readbytesSTRINGfromfile(appnameoffset, appnamelength)
-        ' getstrings must run before getdirectories and getreghives, which look names up in
-        ' themestrings. Each reader sets its own start position.
-        getstrings()
-        getdirectories()
-        getreghives()
-        readthemefiles()
-        readregkeys()
+            Dim themeapplicationname As String = readbytesSTRINGfromfile(appnameoffset, appnamelength)
+            ' getstrings must run before getdirectories and getreghives, which look names up in
+            ' themestrings. Each reader sets its own start position.
+            getstrings()
+            getdirectories()
+            getreghives()
+            readthemefiles()
+            readregkeys()
 
-        themefilestream.Close()
+        Finally
+            themefilestream.Close()
+        End Try
 
 
     End Sub

@@ -52,9 +52,8 @@ Partial Public Class Form1
     End Enum
 
     Private Sub rb6point5_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb6point5.CheckedChanged
-        ' This test runs before currentos is updated below, so it sees the mode being left, not
-        ' the one being chosen.
-        If Not currentos = osmode.wm6_5 Then
+        ' When this button is being cleared, the mode being chosen is not 6.5.
+        If Not rb6point5.Checked Then
             If chset.Checked Then
                 If Not listpc.Items.Count = 0 Then
                     chsetblackbars.Visible = True
@@ -268,7 +267,9 @@ Partial Public Class Form1
             arra.Reverse()
             Dim dum As Integer
             For Each dum In arra
-                If Not myrapi.DeviceFileExists(fb1.SelectedPath & "\" & listpc.Items.Item(dum)) Then
+                Dim fp As String = fb1.SelectedPath & "\" & listpc.Items.Item(dum)
+                If deviceshowing Then fp = If(devicepath = "Device Memory", "My Documents", devicepath) & "\" & listpc.Items.Item(dum)
+                If Not If(deviceshowing, myrapi.DeviceFileExists(fp), IO.File.Exists(fp)) Then
                     listpc.Items.RemoveAt(dum)
                 End If
             Next
@@ -310,9 +311,9 @@ Partial Public Class Form1
 
         End Try
         Try
-            ' Readings above 100 are shown as 100%.
+            ' Readings above 100, such as 255 for an unknown level, are shown as Unknown.
             If pstat.BatteryLifePercent > 100 Then
-                strBat = 100 & "%"
+                strBat = "Unknown"
             Else
                 strBat = pstat.BatteryLifePercent & "%"
             End If
@@ -442,7 +443,7 @@ Partial Public Class Form1
         If listpc.Items.Count > 0 Then
             DeleteThemeToolStripMenuItem.Enabled = True
         End If
-        If listpc.Items.Count > 0 Then
+        If connect() AndAlso listpc.Items.Count > 0 Then
             SetActiveThemeToolStripMenuItem.Enabled = True
         End If
         CopyAllCheckedThemesToolStripMenuItem.Visible = True

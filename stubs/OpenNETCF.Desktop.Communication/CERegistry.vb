@@ -30,7 +30,7 @@ Namespace OpenNETCF.Desktop.Communication
             For Each line As String In File.ReadAllLines(StoreFile)
                 If line.StartsWith("[") AndAlso line.EndsWith("]") Then
                     values = New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
-                    keys(Normalize(line.Substring(1, line.Length - 2))) = values
+                    keys(line.Substring(1, line.Length - 2)) = values
                 ElseIf line.Contains("=") AndAlso values IsNot Nothing Then
                     Dim value As String = line.Substring(line.IndexOf("=") + 1)
                     If value.StartsWith("dword:") Then
@@ -59,10 +59,10 @@ Namespace OpenNETCF.Desktop.Communication
         End Sub
 
         ''' <summary>
-        ''' Joins the segments of a key path with single backslashes, so "\A\\B" names "A\B".
+        ''' Takes a subkey path as written, but for an optional leading backslash: "\A\B" names "A\B".
         ''' </summary>
         Private Shared Function Normalize(ByVal keypath As String) As String
-            Return String.Join("\", keypath.Split(New Char() {"\"c}, StringSplitOptions.RemoveEmptyEntries))
+            Return keypath.TrimStart("\"c)
         End Function
 
         Private Function Values() As Dictionary(Of String, Object)
@@ -73,7 +73,7 @@ Namespace OpenNETCF.Desktop.Communication
 
         Public Function CreateSubKey(ByVal subkey As String) As CERegistryKey
             Dim keys As Dictionary(Of String, Dictionary(Of String, Object)) = Load()
-            Dim name As String = Normalize(keyname & "\" & subkey)
+            Dim name As String = keyname & "\" & Normalize(subkey)
             If Not keys.ContainsKey(name) Then
                 keys(name) = New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
                 Save(keys)
@@ -82,7 +82,7 @@ Namespace OpenNETCF.Desktop.Communication
         End Function
 
         Public Function OpenSubKey(ByVal subkey As String, Optional ByVal writable As Boolean = False) As CERegistryKey
-            Dim name As String = Normalize(keyname & "\" & subkey)
+            Dim name As String = keyname & "\" & Normalize(subkey)
             If Not Load().ContainsKey(name) Then Return Nothing
             Return New CERegistryKey(name)
         End Function

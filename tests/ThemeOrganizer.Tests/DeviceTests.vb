@@ -50,7 +50,7 @@ Public Class DeviceTests
         form.chsetblackbars.Checked = True
         form.btncopy.PerformClick()
         Assert.Equal("Theme Set!", form.lbcopied.Text)
-        Assert.Contains("Skin=My Documents\Navy.tsk", Registry(device))
+        Assert.Contains("[HKEY_CURRENT_USER\Software\Microsoft\Today]" & Environment.NewLine & "Skin=My Documents\Navy.tsk", Registry(device))
         Assert.Contains("BaseHue=dword:160", Registry(device))
         Assert.DoesNotContain("4=dword:1", Registry(device))
         Assert.Empty(Directory.GetFiles(Path.Combine(device, "Windows")))

@@ -13,7 +13,8 @@ Public Class PreviewTests
 
     <Fact>
     Public Sub SelectedThemeIsDrawnWithItsWallpaperReflectionAndType()
-        Samples.Theme(DefaultFolder, "Navy")
+        ' Twelve files: the extensions run .001 to .012.
+        Samples.Theme(DefaultFolder, "Navy", morefiles:=10)
         Dim form As Form1 = MainWindow()
         Assert.StartsWith("QVGA Theme (", form.lbthemetype.Text)
         Assert.Equal(New Size(240, 320), form.pbtheme.Image.Size)
@@ -57,8 +58,21 @@ Public Class PreviewTests
 
     <Fact>
     Public Sub UseStartImageShowsTheStartWallpaper()
-        Samples.Theme(DefaultFolder, "Start", New Dictionary(Of String, Byte()) From {{"UseStartImage", {1}}})
+        ' A string value before it leaves the next record where it starts.
+        Samples.Theme(DefaultFolder, "Start", New Dictionary(Of String, Byte()) From {{"UseStartImage", {1}}}, strings:=New Dictionary(Of String, String) From {{"Wallpaper", "\Windows\stwater.jpg"}})
         Assert.Equal(Color.DarkRed.ToArgb, Pixel(MainWindow(), 120, 200).ToArgb)
+    End Sub
+
+    <Fact>
+    Public Sub BlackBarsOptionIsOfferedOutsideWM65()
+        Samples.Theme(DefaultFolder, "Navy")
+        Dim form As Form1 = MainWindow()
+        form.chset.Checked = True
+        Assert.True(form.chsetblackbars.Visible)
+        form.rb6point5.Checked = True
+        Assert.False(form.chsetblackbars.Visible)
+        form.wm6.Checked = True
+        Assert.True(form.chsetblackbars.Visible)
     End Sub
 
     <Fact>

@@ -15,21 +15,28 @@ Public Module Samples
 
     ''' <summary>
     ''' Writes name.tsk into folder: a Today wallpaper (navy) and a Start wallpaper (dark red) of the
-    ''' given size, and, unless left out, the install file with the given registry values.
+    ''' given size, as many more files as asked, and, unless left out, the install file with the
+    ''' given string values first, then the other registry values.
     ''' </summary>
-    Public Function Theme(ByVal folder As String, ByVal name As String, Optional ByVal values As Dictionary(Of String, Byte()) = Nothing, Optional ByVal width As Integer = 240, Optional ByVal height As Integer = 320, Optional ByVal withinstallfile As Boolean = True) As String
+    Public Function Theme(ByVal folder As String, ByVal name As String, Optional ByVal values As Dictionary(Of String, Byte()) = Nothing, Optional ByVal width As Integer = 240, Optional ByVal height As Integer = 320, Optional ByVal withinstallfile As Boolean = True, Optional ByVal morefiles As Integer = 0, Optional ByVal strings As Dictionary(Of String, String) = Nothing) As String
         Dim work As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath, Path.GetRandomFileName)).FullName
         Dim parts As New List(Of String)
+        Dim names As New List(Of String) From {"tdywater.jpg", "stwater.jpg"}
         For Each wallpaper In {Color.Navy, Color.DarkRed}
-            parts.Add(Path.Combine(work, "theme.00" & (parts.Count + 1)))
+            parts.Add(Path.Combine(work, "theme." & (parts.Count + 1).ToString("000")))
             Using image As New Bitmap(width, height), g As Graphics = Graphics.FromImage(image)
                 g.Clear(wallpaper)
                 image.Save(parts.Last, Imaging.ImageFormat.Png)
             End Using
         Next
+        For i As Integer = 1 To morefiles
+            parts.Add(Path.Combine(work, "theme." & (parts.Count + 1).ToString("000")))
+            File.WriteAllText(parts.Last, "file " & i)
+            names.Add("more" & i & ".txt")
+        Next
         If withinstallfile Then
             parts.Add(Path.Combine(work, "LDTHEM~1.000"))
-            File.WriteAllBytes(parts.Last, InstallFile({"tdywater.jpg", "stwater.jpg"}, If(values, New Dictionary(Of String, Byte()))))
+            File.WriteAllBytes(parts.Last, InstallFile(names.ToArray, If(values, New Dictionary(Of String, Byte())), If(strings, New Dictionary(Of String, String))))
         End If
         Directory.CreateDirectory(folder)
         Dim tsk As String = Path.Combine(folder, name & ".tsk")
@@ -39,19 +46,21 @@ Public Module Samples
         Return tsk
     End Function
 
-    Private Function InstallFile(ByVal names As String(), ByVal values As Dictionary(Of String, Byte())) As Byte()
+    Private Function InstallFile(ByVal names As String(), ByVal values As Dictionary(Of String, Byte()), ByVal strings As Dictionary(Of String, String)) As Byte()
         Dim files As New MemoryStream, keys As New MemoryStream
         Dim filewriter As New BinaryWriter(files), keywriter As New BinaryWriter(keys)
         For i As Short = 0 To CShort(names.Length - 1)
             filewriter.Write(CShort(i + 1)) : filewriter.Write(0S) : filewriter.Write(0S) : filewriter.Write(0)
             filewriter.Write(CShort(names(i).Length + 1)) : filewriter.Write(Encoding.ASCII.GetBytes(names(i) & vbNullChar))
         Next
+        ' Type bytes (0,0): a string, its text and a NUL; type bytes (1,0): binary, kept as its data
+        ' bytes.
+        Dim records = strings.Select(Function(text) Tuple.Create(New Byte() {0, 0, 0, 0}, Encoding.ASCII.GetBytes(text.Key & vbNullChar & text.Value & vbNullChar))).Concat(
+                      values.Select(Function(value) Tuple.Create(New Byte() {1, 0, 0, 0}, Encoding.ASCII.GetBytes(value.Key & vbNullChar).Concat(value.Value).ToArray)))
         Dim keynumber As Short = 0
-        For Each value In values
-            ' Type bytes (1,0): binary, kept as its data bytes.
-            Dim data As Byte() = Encoding.ASCII.GetBytes(value.Key & vbNullChar).Concat(value.Value).ToArray
-            keywriter.Write(keynumber) : keywriter.Write(0S) : keywriter.Write(0S) : keywriter.Write(New Byte() {1, 0, 0, 0})
-            keywriter.Write(CShort(data.Length)) : keywriter.Write(data)
+        For Each record In records
+            keywriter.Write(keynumber) : keywriter.Write(0S) : keywriter.Write(0S) : keywriter.Write(record.Item1)
+            keywriter.Write(CShort(record.Item2.Length)) : keywriter.Write(record.Item2)
             keynumber += 1S
         Next
         Dim header As New MemoryStream, writer As New BinaryWriter(header)
