@@ -14,6 +14,7 @@ Public Class Device_Information
 
         Else
             Me.Close()
+            Exit Sub
         End If
         Dim ps As String
         Dim batt As String
@@ -40,9 +41,10 @@ Public Class Device_Information
         End Try
 
         Try
-            ' Readings above 100 are shown as "100%"; every other value is shown unchanged.
+            ' Readings above 100, such as 255 for an unknown level, are shown as "Unknown"; every
+            ' other value is shown unchanged.
             If Sys_Power.BatteryLifePercent > 100 Then
-                batt = 100 & "%"
+                batt = "Unknown"
             Else
                 batt = Sys_Power.BatteryLifePercent & "%"
             End If

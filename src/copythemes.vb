@@ -32,24 +32,29 @@ Public Class copythemes
         Cancel_Button.Text = "Cancel"
         ' A Thread can be started only once, so each time the dialog loads it gets a new one.
         t = New Thread(AddressOf Me.copythemesthread)
-        ' The copy thread writes to pb1, the labels and Cancel_Button directly, and that needs
-        ' this check turned off.
-        CheckForIllegalCrossThreadCalls = False
         If myrapi.DevicePresent = True Then
             t.Start()
         Else
             Me.Close()
         End If
     End Sub
+    ''' <summary>
+    ''' Runs on the copy thread; every change to the dialog's controls is handed to the dialog's
+    ''' own thread through Invoke.
+    ''' </summary>
     Function copythemesthread() As Boolean
-        pb1.Maximum = themestocopy.Count
-        pb1.Value = 0
+        Me.Invoke(Sub()
+                      pb1.Maximum = themestocopy.Count
+                      pb1.Value = 0
+                  End Sub)
         For Each xfile As String In themestocopy
             If Cancel_Button.Tag = "Cancelled" Then
                 t.Abort()
             Else
-                Me.Refresh()
-                Label1.Text = "Copying " & pb1.Value + 1 & " of " & themestocopy.Count & " Themes"
+                Me.Invoke(Sub()
+                              Me.Refresh()
+                              Label1.Text = "Copying " & pb1.Value + 1 & " of " & themestocopy.Count & " Themes"
+                          End Sub)
                 ' This keeps the text after the last backslash, so "C:\Themes\blue.tsk" gives
                 ' "blue.tsk".
                 Dim filename As String = xfile.Remove(0, xfile.LastIndexOf("\") + 1)
@@ -62,11 +67,10 @@ Public Class copythemes
 
                 If myrapi.DeviceFileExists(destination) = True Then
                     If themeoverwrite Then
-                        Dim dr As DialogResult = MsgBox("The Theme '" & destination & "' already exists, would you like to overwrite this file?", MsgBoxStyle.YesNo, "File Exists!")
+                        Dim dr As DialogResult = Me.Invoke(Function() MsgBox("The Theme '" & destination & "' already exists, would you like to overwrite this file?", MsgBoxStyle.YesNo, "File Exists!"))
                         If dr = Windows.Forms.DialogResult.No Then
-                            ' Answering No ends the whole copy, not just this file, and skips the
-                            ' completion text below.
-                            Exit Function
+                            ' Answering No skips this file only, and it is not counted as copied.
+                            GoTo 6
                         ElseIf dr = Windows.Forms.DialogResult.Yes Then
                             myrapi.DeleteDeviceFile(destination)
                         End If
@@ -85,23 +89,26 @@ Public Class copythemes
                         Try
                             myrapi.CopyFileToDevice(xfile, destination, True)
                         Catch ex3 As Exception
-                            MsgBox("Error Transferring the Theme " & destination)
+                            Me.Invoke(Sub() MsgBox("Error Transferring the Theme " & destination))
                             GoTo 6
                         End Try
                     End Try
                 End Try
-5:              pb1.Value = pb1.Value + 1
+5:              Me.Invoke(Sub() pb1.Value = pb1.Value + 1)
 6:
             End If
         Next
-        Label1.Text = themestocopy.Count & " Themes sucessfully copied!"
-        Label2.Text = "Click 'OK' to close this Dialog"
-        Cancel_Button.Text = "Close"
-        ' This replaces the text set above with the real count. For example, with 5 selected and 4
-        ' copied it reads "4 Themes sucessfully copied! - Error copying 1 Themes!)".
-        Label1.Text = pb1.Value & " Themes sucessfully copied!"
-        If pb1.Value < pb1.Maximum Then
-            Label1.Text &= " - Error copying " & pb1.Maximum - pb1.Value & " Themes!)"
-        End If
+        Me.Invoke(Sub()
+                      Label1.Text = themestocopy.Count & " Themes sucessfully copied!"
+                      Label2.Text = "Click 'OK' to close this Dialog"
+                      Cancel_Button.Text = "Close"
+                      ' This replaces the text set above with the real count. For example, with 5
+                      ' selected and 4 copied it reads "4 Themes sucessfully copied! - Error
+                      ' copying 1 Themes!)".
+                      Label1.Text = pb1.Value & " Themes sucessfully copied!"
+                      If pb1.Value < pb1.Maximum Then
+                          Label1.Text &= " - Error copying " & pb1.Maximum - pb1.Value & " Themes!)"
+                      End If
+                  End Sub)
     End Function
 End Class

@@ -46,10 +46,10 @@ Public Class Options
                 Next n
                 Try
                     chdevicelocation.Items.Add("Device Memory")
-                    If filepathstring Is Nothing Then
+                    If filepathstring = "" Then
                         chdevicelocation.Text = "Device Memory"
                     Else
-                        chdevicelocation.Text = ""
+                        chdevicelocation.Text = filepathstring
                     End If
                 Catch ex As Exception
                     chdevicelocation.SelectedIndex = 0
@@ -68,6 +68,8 @@ Public Class Options
     End Sub
 
     Private Sub Options_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+        ' Only OK keeps the changes; closing the dialog any other way discards them.
+        If Me.DialogResult <> System.Windows.Forms.DialogResult.OK Then Exit Sub
 
         ' Stores 0 for unchecked and 1 for checked.
         showdeleteconfirmation = (CInt(chshowdelete.CheckState))

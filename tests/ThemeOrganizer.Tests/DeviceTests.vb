@@ -137,6 +137,32 @@ Public Class DeviceTests
     End Sub
 
     <Fact>
+    Public Sub CopyAllCheckedThemesGoesOnPastAThemeTheUserWillNotOverwrite()
+        Dim device As String = Samples.Device()
+        File.WriteAllText(Path.Combine(device, "My Documents", "One.tsk"), "kept")
+        Samples.Theme(DefaultFolder, "One")
+        Samples.Theme(DefaultFolder, "Two")
+        Dim form As Form1 = MainWindow(themeoverwrite:=True)
+        form.SellectAllToolStripMenuItem.PerformClick()
+        Answer("MessageBoxForm", Function(box)
+                                     box.DialogResult = DialogResult.No
+                                     Return True
+                                 End Function)
+        Dim progress As String = Nothing
+        Dim waited As Stopwatch = Stopwatch.StartNew
+        Answer("copythemes", Function(dialog)
+                                 If dialog.Controls.Find("Cancel_Button", True)(0).Text <> "Close" AndAlso waited.Elapsed.TotalSeconds < 10 Then Return False
+                                 progress = dialog.Controls.Find("Label1", True)(0).Text
+                                 dialog.Close()
+                                 Return True
+                             End Function)
+        form.CopyAllCheckedThemesToolStripMenuItem.PerformClick()
+        Assert.Equal("1 Themes sucessfully copied! - Error copying 1 Themes!)", progress)
+        Assert.Equal("kept", File.ReadAllText(Path.Combine(device, "My Documents", "One.tsk")))
+        Assert.True(File.Exists(Path.Combine(device, "My Documents", "Two.tsk")))
+    End Sub
+
+    <Fact>
     Public Sub CopyAllCheckedThemesIsRefusedWhenTheyDoNotFitInDeviceMemory()
         Dim device As String = Samples.Device(storesize:=1000)
         Samples.Theme(DefaultFolder, "One")
@@ -161,17 +187,20 @@ Public Class DeviceTests
         Samples.Theme(DefaultFolder, "Navy")
         Dim form As Form1 = MainWindow()
         Dim locations As String() = Nothing
-        Answer("Options", Function(options)
-                              Dim box As ComboBox = CType(options.Controls("chdevicelocation"), ComboBox)
-                              locations = box.Items.Cast(Of String).ToArray
-                              box.SelectedItem = "Storage Card\"
-                              options.Close()
-                              Return True
-                          End Function)
-        Click(form.tsoptions)
-        Assert.Equal({"Storage Card\", "Device Memory"}, locations)
-        form.CopyThemeToolStripMenuItem.PerformClick()
-        Assert.True(File.Exists(Path.Combine(device, "Storage Card", "Navy.tsk")))
+        For Each ok As Boolean In {False, True}
+            Answer("Options", Function(options)
+                                  Dim box As ComboBox = CType(options.Controls("chdevicelocation"), ComboBox)
+                                  locations = box.Items.Cast(Of String).ToArray
+                                  box.SelectedItem = "Storage Card\"
+                                  If ok Then CType(options.Controls("OK_Button"), Button).PerformClick() Else options.Close()
+                                  Return True
+                              End Function)
+            Click(form.tsoptions)
+            Assert.Equal({"Storage Card\", "Device Memory"}, locations)
+            form.CopyThemeToolStripMenuItem.PerformClick()
+            ' Closing the dialog without OK keeps the location it had.
+            Assert.Equal(ok, File.Exists(Path.Combine(device, "Storage Card", "Navy.tsk")))
+        Next
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
