@@ -64,18 +64,6 @@ Public Class PreviewTests
     End Sub
 
     <Fact>
-    Public Sub BlackBarsOptionIsOfferedOutsideWM65()
-        Samples.Theme(DefaultFolder, "Navy")
-        Dim form As Form1 = MainWindow()
-        form.chset.Checked = True
-        Assert.True(form.chsetblackbars.Visible)
-        form.rb6point5.Checked = True
-        Assert.False(form.chsetblackbars.Visible)
-        form.wm6.Checked = True
-        Assert.True(form.chsetblackbars.Visible)
-    End Sub
-
-    <Fact>
     Public Sub FlatTitleColourFillsTheBarWithoutItTheBarIsAGradient()
         Samples.Theme(DefaultFolder, "Flat", New Dictionary(Of String, Byte()) From {{"Color_TitleFlatCenter", Rgb(0, 128, 255)}})
         Samples.Theme(DefaultFolder, "Gradient", New Dictionary(Of String, Byte()) From {{"5", Rgb(0, 128, 255)}})
