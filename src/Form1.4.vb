@@ -121,29 +121,35 @@ Partial Public Class Form1
         If gradienttop Then
             createWM6gradientbar(gx, colorcollection(cols.solidtopbar), topbar)
         Else
-            gx.FillRectangle(New SolidBrush(colorcollection(cols.solidtopbar)), topbar)
+            Using topbrush As New SolidBrush(colorcollection(cols.solidtopbar))
+                gx.FillRectangle(topbrush, topbar)
+            End Using
         End If
         If gradientbottom Then
             createWM6gradientbar(gx, colorcollection(cols.solidbottombar), bottombar)
         Else
-            gx.FillRectangle(New SolidBrush(colorcollection(cols.solidbottombar)), bottombar)
+            Using bottombrush As New SolidBrush(colorcollection(cols.solidbottombar))
+                gx.FillRectangle(bottombrush, bottombar)
+            End Using
         End If
-        mtext = New Font("Tahoma", 8.25!)
-        Dim barbrush As New SolidBrush(colorcollection(cols.bottombartext))
-        gx.DrawString("Start", mtext, barbrush, 6, 6)
-        gx.DrawString("Calendar", mtext, barbrush, 6, devheight - 20)
-        gx.DrawString("Contacts", mtext, barbrush, New RectangleF(0, devheight - 20, devwidth - 6, 20), New StringFormat With {.Alignment = StringAlignment.Far})
+        Using barbrush As New SolidBrush(colorcollection(cols.bottombartext)), farright As New StringFormat With {.Alignment = StringAlignment.Far}
+            gx.DrawString("Start", mtext, barbrush, 6, 6)
+            gx.DrawString("Calendar", mtext, barbrush, 6, devheight - 20)
+            gx.DrawString("Contacts", mtext, barbrush, New RectangleF(0, devheight - 20, devwidth - 6, 20), farright)
+        End Using
         ' The second Today item is drawn as the highlighted one.
         Dim items() As String = {Today.ToLongDateString, "Tap here to set owner information", "No upcoming appointments", "No unread messages", "No tasks"}
-        For i As Integer = 0 To items.Length - 1
-            Dim row As New Rectangle(0, 30 + i * 20, devwidth, 20)
-            If i = 1 Then
-                gx.FillRectangle(New SolidBrush(colorcollection(cols.todayhighlighteditem)), row)
-                gx.DrawString(items(i), mtext, New SolidBrush(colorcollection(cols.todayhighlightedtext)), 6, row.Y + 3)
-            Else
-                gx.DrawString(items(i), mtext, New SolidBrush(colorcollection(cols.todayscreentext)), 6, row.Y + 3)
-            End If
-        Next
+        Using textbrush As New SolidBrush(colorcollection(cols.todayscreentext)), highlightbrush As New SolidBrush(colorcollection(cols.todayhighlighteditem)), highlighttextbrush As New SolidBrush(colorcollection(cols.todayhighlightedtext))
+            For i As Integer = 0 To items.Length - 1
+                Dim row As New Rectangle(0, 30 + i * 20, devwidth, 20)
+                If i = 1 Then
+                    gx.FillRectangle(highlightbrush, row)
+                    gx.DrawString(items(i), mtext, highlighttextbrush, 6, row.Y + 3)
+                Else
+                    gx.DrawString(items(i), mtext, textbrush, 6, row.Y + 3)
+                End If
+            Next
+        End Using
         gx.Dispose()
         pbtheme.Image = preview
         PictureBox1.Image = turned(preview)

@@ -79,7 +79,7 @@ Partial Public Class Form1
     Dim drawn As Boolean
     Dim colorcollection(19) As Color
     Dim datapath As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath, Path.GetRandomFileName)).FullName
-    Dim mtext As Font
+    Dim mtext As New Font("Tahoma", 8.25!)
     Dim lastbrowsed As String
     Dim topbar As Rectangle
     Dim bottombar As Rectangle
