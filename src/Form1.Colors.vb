@@ -21,10 +21,7 @@ Partial Public Class Form1
         g = g + ((255 - g) / 3) * 2
         b = b + ((255 - b) / 3) * 2
 
-        Dim newc As Color
-        newc = Color.FromArgb(r, g, b)
-
-        Return newc
+        Return Color.FromArgb(r, g, b)
     End Function
     Public Function getdarkest(ByVal col As Color) As Color
         Dim r As Integer = col.R
@@ -45,31 +42,25 @@ Partial Public Class Form1
             b = 0
         End If
 
-        Dim newc As Color
-        newc = Color.FromArgb(r, g, b)
-
-        Return newc
+        Return Color.FromArgb(r, g, b)
     End Function
 
     Public Sub getwm5colors(ByVal col As Color)
-        Dim thecolor As Color = col
-        Dim hue As Single = thecolor.GetHue
+        Dim hue As Single = col.GetHue
         ' GetHue returns 0 to 360, so scaling by two thirds gives 0 to 240; a hue of 180 becomes
         ' 120.
         hue = hue / 3  'now in range from 0 to 120
         hue = hue * 2  'now in range from 0 to 240
 
-        Dim theindex As Single = hue
-
         Dim returncolorstring As String
 
         ' GetHue also returns 0 for grays, so a zero hue is only treated as a colour when
         ' there is some saturation.
-        If theindex = 0 Then
-            If thecolor.GetSaturation > 0 Then
-                returncolorstring = mycolors(theindex + 1)
+        If hue = 0 Then
+            If col.GetSaturation > 0 Then
+                returncolorstring = mycolors(hue + 1)
                 grayscale = False
-                huenumber = theindex + 1
+                huenumber = hue + 1
             Else
                 grayscale = True
                 ' Grays get a fixed colour and leave before wm5color is set from the string table
@@ -80,15 +71,15 @@ Partial Public Class Form1
             End If
         Else
             ' Collection indexes start at 1, so hues below 1 use the first entry.
-            If theindex < 1 And thecolor.GetSaturation > 0 Then
-                returncolorstring = mycolors(theindex + 1)
+            If hue < 1 And col.GetSaturation > 0 Then
+                returncolorstring = mycolors(hue + 1)
                 grayscale = False
-                huenumber = theindex + 1
+                huenumber = hue + 1
             Else
-                returncolorstring = mycolors(CInt(theindex))
+                returncolorstring = mycolors(CInt(hue))
                 grayscale = False
                 ' Hue 120 gives 376 here.
-                huenumber = 256 + theindex
+                huenumber = 256 + hue
             End If
         End If
         wm5color = getcolorfromstring(returncolorstring)

@@ -166,9 +166,7 @@ Partial Public Class Form1
             End If
             installtheme(fp, themeisvga)
         Else
-            ' GetHashCode on a Boolean gives 1 for True and 0 for False, so the check box state
-            ' goes through as 1 or 0.
-            sendtheme(devicepath, listpc.SelectedItem, chset.Checked.GetHashCode, themeoverwrite)
+            sendtheme(devicepath, listpc.SelectedItem, chset.Checked, themeoverwrite)
         End If
     End Sub
 

@@ -294,7 +294,7 @@ Partial Public Class Form1
             lbcopied.Text = "Theme Copied!"
         End If
 setit:
-10:     normalcursor()
+        normalcursor()
         lbcopied.Visible = True
     End Sub
     Public Function installtheme(ByVal theme As String, ByVal vga As Boolean) As Boolean
@@ -488,7 +488,6 @@ MessageBoxDefaultButton.Button1)
         stmpSize(6) = "EB"
         stmpSize(7) = "ZB"
         stmpSize(8) = "YB"
-        P_Bytes = CDbl(P_Bytes)
         For i As Integer = UBound(stmpSize) To 0 Step -1
             If P_Bytes >= (1024 ^ i) Then
                 Return ThreeNonZeroDigits(P_Bytes / (1024 ^ i)) & " " & stmpSize(i)
@@ -540,8 +539,7 @@ MessageBoxDefaultButton.Button1)
             ' btncopy.Tag keeps the device path.
             myrapi.CopyFileFromDevice(datapath & "\temp.ltf", devtasks, True)
             listpc.Tag = datapath & "\temp.ltf"
-            Dim file As String = DirectCast(listpc.Tag, String)
-            themesize = New FileInfo(file).Length
+            themesize = New FileInfo(listpc.Tag).Length
             selecttheme()
             Cursor.Current = Cursors.Default
 

@@ -1,9 +1,7 @@
 Imports System.IO
-Imports OpenNETCF.ActiveSync
 Imports System.Drawing.Drawing2D
 Imports System.Runtime.InteropServices
 Imports System.Text
-Imports OpenNETCF.ActiveSync.Rapi
 Imports System.Security.Permissions
 Imports System.Math
 
@@ -126,9 +124,7 @@ Partial Public Class Form1
         g += CInt(((255 - g) / 8) * 2)
         b += CInt(((255 - b) / 8) * 2)
 
-        Dim mycol As Color = Color.FromArgb(r, g, b)
-
-        Return mycol
+        Return Color.FromArgb(r, g, b)
 
     End Function
 
@@ -147,9 +143,7 @@ Partial Public Class Form1
         If g < 0 Then g = 0
         If b < 0 Then b = 0
 
-        Dim mycol As Color = Color.FromArgb(r, g, b)
-
-        Return mycol
+        Return Color.FromArgb(r, g, b)
 
     End Function
 
@@ -171,9 +165,7 @@ Partial Public Class Form1
         If b < 0 Then b = 0
 
 
-        Dim mycol As Color = Color.FromArgb(r, g, b)
-
-        Return mycol
+        Return Color.FromArgb(r, g, b)
     End Function
 
     Public Function readthemefiles() As String
@@ -204,18 +196,15 @@ Partial Public Class Form1
 
     End Function
    
-    Public Function readbytesSTRINGfromfile(ByVal byteoffset As Integer, ByVal byvalbytelength As Integer) As String
+    Public Function readbytesSTRINGfromfile(ByVal byteoffset As Integer, ByVal bytelength As Integer) As String
         ' On any error the function returns Nothing.
         Try
             ' VB upper bounds are inclusive, so this holds length+1 bytes. The extra byte, and any
             ' bytes a short read leaves, stay zero and are trimmed by bytetostring.
-            Dim bytearray(byvalbytelength) As Byte
+            Dim bytearray(bytelength) As Byte
             themefilestream.Position = byteoffset
-            themefilestream.Read(bytearray, 0, byvalbytelength)
-            Dim mystr As Object
-            mystr = bytetostring(bytearray)
-            Dim trimmedstring As String = mystr.ToString.TrimEnd
-            Return trimmedstring
+            themefilestream.Read(bytearray, 0, bytelength)
+            Return bytetostring(bytearray).TrimEnd
 
         Catch ex As Exception
 
@@ -229,13 +218,13 @@ Partial Public Class Form1
         For I = 0 To regkeys.Length - 1
             If regkeys(I) = nam Then
                 If IsArray(regvalues(I)) Then
-                    Dim myt As Array = regvalues(I)
+                    Dim values As Array = regvalues(I)
                     ' Array values give red, green and blue from the first three elements. Later
                     ' elements are ignored, and fewer than three yield Nothing.
-                    If myt.Length < 3 Then Return Nothing
-                    Dim red As Integer = myt(0)
-                    Dim green As Integer = myt(1)
-                    Dim blue As Integer = myt(2)
+                    If values.Length < 3 Then Return Nothing
+                    Dim red As Integer = values(0)
+                    Dim green As Integer = values(1)
+                    Dim blue As Integer = values(2)
                     myval = Color.FromArgb(red, green, blue)
                 Else
                     ' Non-array values are taken as a packed ARGB integer, so alpha comes from the
@@ -258,12 +247,11 @@ Partial Public Class Form1
 
             If regkeys(I) = nam Then
                 If IsArray(regvalues(I)) Then
-                    Dim myt() As Byte = regvalues(I)
-                    If myt.Length >= 4 Then
+                    Dim bytes() As Byte = regvalues(I)
+                    If bytes.Length >= 4 Then
                         ' The first four bytes are read as a little-endian Int32. Shorter values,
                         ' non-array values and missing keys give Nothing.
-                        Dim myt2 As Int32 = BitConverter.ToInt32(myt, 0)
-                        Return myt2
+                        Return BitConverter.ToInt32(bytes, 0)
                     End If
                 End If
             End If
@@ -473,10 +461,9 @@ Partial Public Class Form1
         For Each mbyte In ba
             strbu.Append(Convert.ToChar(mbyte))
         Next
-        Dim mystring As String = strbu.ToString()
         ' Each byte becomes the character with the same code 0-255, with no text encoding. Only
         ' leading and trailing null characters are trimmed; embedded ones stay.
-        Return mystring.Trim(vbNullChar)
+        Return strbu.ToString().Trim(vbNullChar)
     End Function
 
     ''' <summary>
@@ -622,11 +609,10 @@ Partial Public Class Form1
         For I = 0 To regkeys.Length - 1
             If regkeys(I) = "UseStartImage" Then
                 If IsArray(regvalues(I)) Then
-                    Dim myt() As Byte = regvalues(I)
-                    If myt.Length >= 1 Then
+                    Dim bytes() As Byte = regvalues(I)
+                    If bytes.Length >= 1 Then
                         ' The result is True when the first byte is non-zero.
-                        Dim myt2 As Boolean = BitConverter.ToBoolean(myt, 0)
-                        Return myt2
+                        Return BitConverter.ToBoolean(bytes, 0)
                     End If
                 End If
             End If
@@ -642,12 +628,11 @@ Partial Public Class Form1
         For I = 0 To regkeys.Length - 1
             If regkeys(I) = "DPI" Then
                 If IsArray(regvalues(I)) Then
-                    Dim myt() As Byte = regvalues(I)
-                    If myt.Length >= 2 Then
+                    Dim bytes() As Byte = regvalues(I)
+                    If bytes.Length >= 2 Then
                         ' The first two bytes are read as a little-endian Int16, and only exactly
                         ' 192 counts as VGA.
-                        Dim myt2 As Int16 = BitConverter.ToInt16(myt, 0)
-                        If myt2 = 192 Then Return True
+                        If BitConverter.ToInt16(bytes, 0) = 192 Then Return True
                     End If
                 End If
             End If

@@ -16,7 +16,6 @@ Partial Public Class Form1
         For Each fi1 In di1.GetFiles("*.tsk")
             listpc.Items.Add(fi1.Name, False)
         Next
-        foldername = fb1.SelectedPath.Substring(fb1.SelectedPath.LastIndexOfAny("\/"))
         listpc.Focus()
         If listpc.Items.Count > 0 Then
             CopyThemeToolStripMenuItem.Enabled = True

@@ -70,9 +70,7 @@ Public Module StartUpTest
         Else
 
             Dim wmi As New clsWMI
-            Dim wrp As String
-            wrp = wmi.WindowsDirectory
-            If System.IO.File.Exists(wrp.ToString & "\WindowsMobile\rapi.dll") Then
+            If System.IO.File.Exists(wmi.WindowsDirectory & "\WindowsMobile\rapi.dll") Then
                 Application.EnableVisualStyles()
                 Application.Run(New Form1)
             Else

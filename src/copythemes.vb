@@ -94,7 +94,7 @@ Public Class copythemes
                         End Try
                     End Try
                 End Try
-5:              Me.Invoke(Sub() pb1.Value = pb1.Value + 1)
+                Me.Invoke(Sub() pb1.Value = pb1.Value + 1)
 6:
             End If
         Next

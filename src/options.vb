@@ -21,27 +21,15 @@ Public Class Options
     Public Sub findstorage()
 
         If myrapi.DevicePresent Then
-            Dim fileattrib As Integer
-
-            Dim temformatext As String
-
             Try
-                Dim filepathstring As String = ""
-                If chdevicelocation.Text = "" Then
-                Else
-                    filepathstring = chdevicelocation.Text
-                End If
+                Dim filepathstring As String = chdevicelocation.Text
                 chdevicelocation.Items.Clear()
-                Dim p As String = "*"
-                Dim enumOfFiles As OpenNETCF.Desktop.Communication.FileList = myrapi.EnumFiles(p)
-                Dim numberOfFiles As Integer = enumOfFiles.Count
-                For n As Integer = 0 To numberOfFiles - 1
-                    fileattrib = CInt(enumOfFiles.Item(n).FileAttributes)
+                Dim enumOfFiles As FileList = myrapi.EnumFiles("*")
+                For n As Integer = 0 To enumOfFiles.Count - 1
                     ' Only entries whose attribute value is exactly 272 are listed, each with a
                     ' trailing backslash; any other attribute combination is skipped.
                     If CInt(enumOfFiles.Item(n).FileAttributes) = 272 Then
-                        temformatext = enumOfFiles.Item(n).FileName
-                        chdevicelocation.Items.Add(temformatext & "\")
+                        chdevicelocation.Items.Add(enumOfFiles.Item(n).FileName & "\")
                     End If
                 Next n
                 Try
@@ -71,9 +59,8 @@ Public Class Options
         ' Only OK keeps the changes; closing the dialog any other way discards them.
         If Me.DialogResult <> System.Windows.Forms.DialogResult.OK Then Exit Sub
 
-        ' Stores 0 for unchecked and 1 for checked.
-        showdeleteconfirmation = (CInt(chshowdelete.CheckState))
-        themeoverwrite = (CInt(chthemeoverwrite.CheckState))
+        showdeleteconfirmation = chshowdelete.Checked
+        themeoverwrite = chthemeoverwrite.Checked
 
         ' A disabled box means no device, so the saved devicepath is kept unchanged.
         If chdevicelocation.Enabled Then
@@ -96,8 +83,8 @@ Public Class Options
             '' Catch the exception
         End Try
 
-        chshowdelete.Checked = CInt(showdeleteconfirmation)
-        chthemeoverwrite.Checked = CInt(themeoverwrite)
+        chshowdelete.Checked = showdeleteconfirmation
+        chthemeoverwrite.Checked = themeoverwrite
         If chdevicelocation.Enabled Then
             chdevicelocation.Text = devicepath
         End If
