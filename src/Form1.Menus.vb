@@ -236,11 +236,11 @@ Partial Public Class Form1
         End If
 
         If dr = DialogResult.Yes Then
-            Dim arra As New ArrayList
+            Dim checkedindices As New ArrayList
             ' CheckedIndices is copied out first because deleting and removing items changes the
             ' live collection while it is being walked.
-            arra.AddRange(listpc.CheckedIndices)
-            For Each i In arra
+            checkedindices.AddRange(listpc.CheckedIndices)
+            For Each i In checkedindices
                 If deviceshowing Then
                     Dim fp As String
                     If devicepath = "Device Memory" Then
@@ -262,13 +262,13 @@ Partial Public Class Form1
             ' indices still to be visited unchanged. With checked indices 1, 3 and 4, removing 4,
             ' then 3, then 1 hits the right items, where ascending order would skip or misremove
             ' them.
-            arra.Reverse()
-            Dim dum As Integer
-            For Each dum In arra
-                Dim fp As String = fb1.SelectedPath & "\" & listpc.Items.Item(dum)
-                If deviceshowing Then fp = If(devicepath = "Device Memory", "My Documents", devicepath) & "\" & listpc.Items.Item(dum)
+            checkedindices.Reverse()
+            Dim index As Integer
+            For Each index In checkedindices
+                Dim fp As String = fb1.SelectedPath & "\" & listpc.Items.Item(index)
+                If deviceshowing Then fp = If(devicepath = "Device Memory", "My Documents", devicepath) & "\" & listpc.Items.Item(index)
                 If Not If(deviceshowing, myrapi.DeviceFileExists(fp), IO.File.Exists(fp)) Then
-                    listpc.Items.RemoveAt(dum)
+                    listpc.Items.RemoveAt(index)
                 End If
             Next
             If listpc.Items.Count > 0 Then
@@ -360,13 +360,13 @@ Partial Public Class Form1
         If myrapi.DevicePresent Then
             info()
             Dim totalthemesize As Long = 0
-            Dim arra As New ArrayList
-            arra.AddRange(listpc.CheckedIndices)
+            Dim checkedindices As New ArrayList
+            checkedindices.AddRange(listpc.CheckedIndices)
             Dim i As Integer
-            For Each i In arra
+            For Each i In checkedindices
                 ' Sizes come from the desktop files, since these themes have not been copied yet.
-                Dim x As New IO.FileInfo(fb1.SelectedPath & "\" & listpc.Items.Item(i))
-                totalthemesize += x.Length
+                Dim themefile As New IO.FileInfo(fb1.SelectedPath & "\" & listpc.Items.Item(i))
+                totalthemesize += themefile.Length
             Next
             ' Free space is only checked when the target is device memory; other device folders
             ' are copied without a size check. For example, three 400 KB themes need 1,200 KB, so
@@ -376,7 +376,7 @@ Partial Public Class Form1
                 Exit Sub
             End If
             Dim fileName As String
-            For Each i In arra
+            For Each i In checkedindices
                 fileName = fb1.SelectedPath & "\" & listpc.Items.Item(i)
                 themestocopy.Add(fileName)
             Next

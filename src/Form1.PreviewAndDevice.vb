@@ -133,9 +133,9 @@ Partial Public Class Form1
             End Using
         End If
         Using barbrush As New SolidBrush(colorcollection(cols.bottombartext)), farright As New StringFormat With {.Alignment = StringAlignment.Far}
-            gx.DrawString("Start", mtext, barbrush, 6, 6)
-            gx.DrawString("Calendar", mtext, barbrush, 6, devheight - 20)
-            gx.DrawString("Contacts", mtext, barbrush, New RectangleF(0, devheight - 20, devwidth - 6, 20), farright)
+            gx.DrawString("Start", todayfont, barbrush, 6, 6)
+            gx.DrawString("Calendar", todayfont, barbrush, 6, devheight - 20)
+            gx.DrawString("Contacts", todayfont, barbrush, New RectangleF(0, devheight - 20, devwidth - 6, 20), farright)
         End Using
         ' The second Today item is drawn as the highlighted one.
         Dim items() As String = {Today.ToLongDateString, "Tap here to set owner information", "No upcoming appointments", "No unread messages", "No tasks"}
@@ -144,9 +144,9 @@ Partial Public Class Form1
                 Dim row As New Rectangle(0, 30 + i * 20, devwidth, 20)
                 If i = 1 Then
                     gx.FillRectangle(highlightbrush, row)
-                    gx.DrawString(items(i), mtext, highlighttextbrush, 6, row.Y + 3)
+                    gx.DrawString(items(i), todayfont, highlighttextbrush, 6, row.Y + 3)
                 Else
-                    gx.DrawString(items(i), mtext, textbrush, 6, row.Y + 3)
+                    gx.DrawString(items(i), todayfont, textbrush, 6, row.Y + 3)
                 End If
             Next
         End Using
@@ -260,9 +260,9 @@ Partial Public Class Form1
         If showoverwrite = True Then
             If myrapi.DeviceFileExists(installlocation) = True Then
 
-                Dim arrantwo = MsgBox("The Theme '" & installlocation & "' already exists, would you like to overwrite this file?", MsgBoxStyle.YesNo, "File Exists!")
-                If arrantwo = MsgBoxResult.No Then Exit Sub
-                If arrantwo = MsgBoxResult.Yes Then
+                Dim answer = MsgBox("The Theme '" & installlocation & "' already exists, would you like to overwrite this file?", MsgBoxStyle.YesNo, "File Exists!")
+                If answer = MsgBoxResult.No Then Exit Sub
+                If answer = MsgBoxResult.Yes Then
                     myrapi.DeleteDeviceFile(installlocation)
                 End If
 
@@ -301,18 +301,18 @@ setit:
         Try
             Dim coloreg As OpenNETCF.Desktop.Communication.CERegistryKey
             waitcursor()
-            Dim tempth As String = " """ & theme & """ "
-            Dim regi As CERegistryKey
+            Dim quotedtheme As String = " """ & theme & """ "
+            Dim todaykey As CERegistryKey
             ' Skin is written before the colour values are cleared. If a later step throws, the
             ' function returns False with Skin already changed.
-            regi = OpenNETCF.Desktop.Communication.CERegistry.CurrentUser.CreateSubKey("Software\Microsoft\Today")
-            regi.SetValue("Skin", theme)
+            todaykey = OpenNETCF.Desktop.Communication.CERegistry.CurrentUser.CreateSubKey("Software\Microsoft\Today")
+            todaykey.SetValue("Skin", theme)
             ' Passing False makes each delete do nothing when the value is absent.
-            regi.DeleteValue("DPI", False)
-            regi.DeleteValue("WatermarkDPI", False)
-            regi.DeleteValue("UseStartImage", False)
-            regi.DeleteValue("Scheme", False)
-            regi.Close()
+            todaykey.DeleteValue("DPI", False)
+            todaykey.DeleteValue("WatermarkDPI", False)
+            todaykey.DeleteValue("UseStartImage", False)
+            todaykey.DeleteValue("Scheme", False)
+            todaykey.Close()
             Try
                 Dim regKey As OpenNETCF.Desktop.Communication.CERegistryKey
                 ' This key may not exist. The inner Try lets a missing key be skipped without
@@ -354,8 +354,8 @@ setit:
             ' wallpapers the new theme brings are not removed.
             removeoldwallpaper(True, True)
             ' wceload runs on the device and CreateProcess returns at once. The quotes and spaces
-            ' in tempth keep a path that contains spaces together as one argument.
-            myrapi.CreateProcess("\Windows\wceload.exe", tempth & " /silent /nodelete /nouninstall /safe")
+            ' in quotedtheme keep a path that contains spaces together as one argument.
+            myrapi.CreateProcess("\Windows\wceload.exe", quotedtheme & " /silent /nodelete /nouninstall /safe")
 
 
             ' Nothing here waits for the install to finish. A fixed pause (9 s for VGA, 6 s
@@ -525,19 +525,19 @@ MessageBoxDefaultButton.Button1)
         Cursor.Show()
         btncopy.Tag = devicepath & "\" & listpc.SelectedItem
         Try
-            Dim devtasks As String
+            Dim devicefile As String
             resettheme()
 
             If devicepath = "Device Memory" Then
-                devtasks = "My Documents\" & listpc.SelectedItem
+                devicefile = "My Documents\" & listpc.SelectedItem
             Else
-                devtasks = devicepath & "\" & listpc.SelectedItem
+                devicefile = devicepath & "\" & listpc.SelectedItem
             End If
 
             ' Every device theme is previewed through the same local temp.ltf, which is
             ' overwritten on each selection. listpc.Tag then points at that copy, while
             ' btncopy.Tag keeps the device path.
-            myrapi.CopyFileFromDevice(datapath & "\temp.ltf", devtasks, True)
+            myrapi.CopyFileFromDevice(datapath & "\temp.ltf", devicefile, True)
             listpc.Tag = datapath & "\temp.ltf"
             themesize = New FileInfo(listpc.Tag).Length
             selecttheme()
@@ -561,12 +561,12 @@ MessageBoxDefaultButton.Button1)
         loadingthemes = True
         listpc.Items.Clear()
         Dim f As FileList
-        Dim devtasks As String = devicepath & "\*.tsk"
+        Dim searchpattern As String = devicepath & "\*.tsk"
         If devicepath = "Device Memory" Then
-            devtasks = "My Documents\*.tsk"
+            searchpattern = "My Documents\*.tsk"
         End If
         loadingthemes = True
-        f = myrapi.EnumFiles(devtasks)
+        f = myrapi.EnumFiles(searchpattern)
         ' EnumFiles can return Nothing, so both checks are needed.
         If Not f Is Nothing Then
             If f.Count > 0 Then
@@ -615,25 +615,25 @@ MessageBoxDefaultButton.Button2)
     End Function
     Public Sub deletemobiletheme()
         If deleteconfirm(True, listpc.SelectedItem) = False Then Exit Sub
-        Dim baobi As Integer = listpc.SelectedIndex
+        Dim deletedindex As Integer = listpc.SelectedIndex
         Cursor.Current = Cursors.WaitCursor
         Cursor.Show()
         Try
-            Dim devtasks As String
+            Dim devicefile As String
 
             If devicepath = "Device Memory" Then
-                devtasks = "My Documents\" & listpc.SelectedItem
+                devicefile = "My Documents\" & listpc.SelectedItem
             Else
-                devtasks = devicepath & "\" & listpc.SelectedItem
+                devicefile = devicepath & "\" & listpc.SelectedItem
             End If
-            myrapi.DeleteDeviceFile(devtasks)
+            myrapi.DeleteDeviceFile(devicefile)
             listpc.Items.Remove(listpc.SelectedItem)
 
             ' Keeps the same index so the next item takes the deleted one's place. After deleting
             ' the last item the index is out of range and the first item is chosen instead; on an
             ' empty list nothing is selected.
             Try
-                listpc.SelectedIndex = baobi
+                listpc.SelectedIndex = deletedindex
             Catch ex As Exception
                 If listpc.Items.Count > 0 Then
                     listpc.SelectedIndex = 0
@@ -647,7 +647,7 @@ MessageBoxDefaultButton.Button2)
     End Sub
     Public Sub deletedesktoptheme()
         If deleteconfirm(False, listpc.SelectedItem) = False Then Exit Sub
-        Dim baobi As Integer = listpc.SelectedIndex
+        Dim deletedindex As Integer = listpc.SelectedIndex
 
         Cursor.Current = Cursors.WaitCursor
         Cursor.Show()
@@ -656,7 +656,7 @@ MessageBoxDefaultButton.Button2)
             File.Delete(listpc.Tag)
             listpc.Items.Remove(listpc.SelectedItem)
             Try
-                listpc.SelectedIndex = baobi
+                listpc.SelectedIndex = deletedindex
             Catch ex As Exception
                 If listpc.Items.Count > 0 Then
                     listpc.SelectedIndex = 0

@@ -48,7 +48,7 @@ Partial Public Class Form1
 
         ' This runs on both check and uncheck. The black-bars option shows only outside wm6_5,
         ' with chset ticked and at least one item in listpc.
-        If Not currentos = Form1.osmode.wm6_5 AndAlso chset.Checked = True AndAlso listpc.Items.Count > 0 Then
+        If Not currentos = osmode.wm6_5 AndAlso chset.Checked = True AndAlso listpc.Items.Count > 0 Then
             chsetblackbars.Visible = True
         Else
             chsetblackbars.Visible = False
@@ -178,12 +178,12 @@ Partial Public Class Form1
 
             ' Each record is 12 fixed bytes plus the name. Every field is read, even when unused,
             ' to keep the stream on record boundaries.
-            Dim filenumber As Short = bw.ReadInt16
-            Dim pointertofiledirectory As Short = bw.ReadInt16
-            Dim attributes As Short = bw.ReadInt16
-            Dim filesize As Int32 = bw.ReadInt32
-            Dim lenoffilename As Short = bw.ReadInt16
-            Dim myfileinbytes() As Byte = bw.ReadBytes(lenoffilename)
+            Dim filenumber As Short = themereader.ReadInt16
+            Dim pointertofiledirectory As Short = themereader.ReadInt16
+            Dim attributes As Short = themereader.ReadInt16
+            Dim filesize As Int32 = themereader.ReadInt32
+            Dim lenoffilename As Short = themereader.ReadInt16
+            Dim myfileinbytes() As Byte = themereader.ReadBytes(lenoffilename)
 
             Dim myname As String = bytetostring(myfileinbytes)
             If filenumber >= 0 AndAlso filenumber < themeimages.Length Then
@@ -240,7 +240,7 @@ Partial Public Class Form1
         Return Nothing
 
     End Function
-    Public Function getregstring(ByVal nam As String)
+    Public Function getregnumber(ByVal nam As String)
 
 
         For I = 0 To regkeys.Length - 1
@@ -268,12 +268,12 @@ Partial Public Class Form1
     Public Function extractcolors() As Boolean
 
         ' The black-bars option outside wm6_5 takes precedence over any BaseHue in the theme.
-        If chsetblackbars.Checked AndAlso Not currentos = Form1.osmode.wm6_5 Then
+        If chsetblackbars.Checked AndAlso Not currentos = osmode.wm6_5 Then
             huenumber = 160
             wm5color = Color.FromArgb(40, 40, 40)
 
-        ElseIf Not getregstring("BaseHue") = Nothing Then
-            Dim mycolornumber As Int64 = getregstring("BaseHue")
+        ElseIf Not getregnumber("BaseHue") = Nothing Then
+            Dim mycolornumber As Int64 = getregnumber("BaseHue")
             ' Values up to 225 select the grayscale scheme. Larger ones are used as a 1-based
             ' position in mycolors and must lie within it, or Item throws.
             If mycolornumber <= 225 Then
@@ -381,12 +381,12 @@ Partial Public Class Form1
 
             For I = 1 To keycount
 
-                Dim regkeyindex As Short = bw.ReadInt16
-                Dim parentkeyindex As Short = bw.ReadInt16
+                Dim regkeyindex As Short = themereader.ReadInt16
+                Dim parentkeyindex As Short = themereader.ReadInt16
 
-                Dim regflagnum As Short = bw.ReadInt16
+                Dim regflagnum As Short = themereader.ReadInt16
 
-                Dim regBytes() As Byte = bw.ReadBytes(4)
+                Dim regBytes() As Byte = themereader.ReadBytes(4)
                 ' Only bytes 0 and 2 of the four type bytes decide the type; bytes 1 and 3 are
                 ' ignored.
                 If regBytes(0) = 0 And regBytes(2) = 0 Then
@@ -402,8 +402,8 @@ Partial Public Class Form1
                     regflag = regflagtype.binary
                 End If
 
-                Dim valuelength As Short = bw.ReadInt16
-                Dim valueinbytes() As Byte = bw.ReadBytes(valuelength)
+                Dim valuelength As Short = themereader.ReadInt16
+                Dim valueinbytes() As Byte = themereader.ReadBytes(valuelength)
 
                 Dim endofstringindex As Integer = Array.IndexOf(Of Byte)(valueinbytes, 0)
 
@@ -430,13 +430,13 @@ Partial Public Class Form1
                 themefilestream.Position = locationtoretrievedata
                 Select Case regflag
                     Case regflagtype.binary
-                        valuefound = bw.ReadBytes(valuelength - (endofstringindex + 1))
+                        valuefound = themereader.ReadBytes(valuelength - (endofstringindex + 1))
                     Case regflagtype.dwordinteger
-                        valuefound = bw.ReadBytes(valuelength - (endofstringindex + 1))
+                        valuefound = themereader.ReadBytes(valuelength - (endofstringindex + 1))
                     Case regflagtype.singlestring
-                        valuefound = bytetostring(bw.ReadBytes(valuelength - (endofstringindex + 1)))
+                        valuefound = bytetostring(themereader.ReadBytes(valuelength - (endofstringindex + 1)))
                     Case regflagtype.stringarray
-                        valuefound = bw.ReadBytes(valuelength - (endofstringindex + 1))
+                        valuefound = themereader.ReadBytes(valuelength - (endofstringindex + 1))
                 End Select
 
                 ' Out-of-range indices are dropped after the record has been consumed, so the
@@ -471,55 +471,55 @@ Partial Public Class Form1
     ''' counts, six 32-bit offsets and eight 16-bit fields, 100 bytes in all. Only the counts,
     ''' offsets and application name position are kept.
     ''' </summary>
-    Public Sub readallbytes()
+    Public Sub readheader()
 
 
-        Dim filesignature() As Byte = bw.ReadBytes(4)
+        Dim filesignature() As Byte = themereader.ReadBytes(4)
 
         Dim themefilename As String = bytetostring(filesignature)
-        Dim versionnumber As Int32 = bw.ReadInt32
+        Dim versionnumber As Int32 = themereader.ReadInt32
 
-        Dim totalfilesize As Int32 = bw.ReadInt32
-        Dim offsettoproperties As Int32 = bw.ReadInt32
-        Dim unknownvalue1 As Int32 = bw.ReadInt32
-        Dim unknownvalue2 As Int32 = bw.ReadInt32
+        Dim totalfilesize As Int32 = themereader.ReadInt32
+        Dim offsettoproperties As Int32 = themereader.ReadInt32
+        Dim unknownvalue1 As Int32 = themereader.ReadInt32
+        Dim unknownvalue2 As Int32 = themereader.ReadInt32
 
 
-        Dim propertiesspacelength As Int32 = bw.ReadInt32
-        Dim usedpropertiesspace As Int32 = bw.ReadInt32
-        Dim availablepropertiesspace As Int32 = bw.ReadInt32
+        Dim propertiesspacelength As Int32 = themereader.ReadInt32
+        Dim usedpropertiesspace As Int32 = themereader.ReadInt32
+        Dim availablepropertiesspace As Int32 = themereader.ReadInt32
 
         'theme data properties
-        Dim themeusedbytes As Int32 = bw.ReadInt32
-        Dim guidinbytes As Int32 = bw.ReadInt32
-        Dim themenameinbytes As Int32 = bw.ReadInt32
+        Dim themeusedbytes As Int32 = themereader.ReadInt32
+        Dim guidinbytes As Int32 = themereader.ReadInt32
+        Dim themenameinbytes As Int32 = themereader.ReadInt32
 
-        stringcount = bw.ReadInt16
-        dircount = bw.ReadInt16
-        filecount = bw.ReadInt16
-        hivecount = bw.ReadInt16
-        keycount = bw.ReadInt16
-        linkcount = bw.ReadInt16
+        stringcount = themereader.ReadInt16
+        dircount = themereader.ReadInt16
+        filecount = themereader.ReadInt16
+        hivecount = themereader.ReadInt16
+        keycount = themereader.ReadInt16
+        linkcount = themereader.ReadInt16
 
-        stringoffset = bw.ReadInt32
-        diroffset = bw.ReadInt32
-        filesoffset = bw.ReadInt32
-        hivesoffset = bw.ReadInt32
-        keysoffset = bw.ReadInt32
-        linksoffset = bw.ReadInt32
+        stringoffset = themereader.ReadInt32
+        diroffset = themereader.ReadInt32
+        filesoffset = themereader.ReadInt32
+        hivesoffset = themereader.ReadInt32
+        keysoffset = themereader.ReadInt32
+        linksoffset = themereader.ReadInt32
 
-        appnameoffset = bw.ReadInt16
-        appnamelength = bw.ReadInt16
+        appnameoffset = themereader.ReadInt16
+        appnamelength = themereader.ReadInt16
 
-        Dim defaultstringindex As Short = bw.ReadInt16
-        Dim defaultstringlength As Short = bw.ReadInt16
+        Dim defaultstringindex As Short = themereader.ReadInt16
+        Dim defaultstringlength As Short = themereader.ReadInt16
 
 
-        Dim previewimageindex As Short = bw.ReadInt16
-        Dim previewimagebytelength As Short = bw.ReadInt16
+        Dim previewimageindex As Short = themereader.ReadInt16
+        Dim previewimagebytelength As Short = themereader.ReadInt16
 
-        Dim displayedtext As Int32 = bw.ReadInt16
-        Dim lenofthemeinbytes As Int32 = bw.ReadInt16
+        Dim displayedtext As Int32 = themereader.ReadInt16
+        Dim lenofthemeinbytes As Int32 = themereader.ReadInt16
 
     End Sub
 
@@ -575,8 +575,8 @@ Partial Public Class Form1
         Try
             themefilestream.Position = 0
             ReDim themetotalbytes(themefilestream.Length)
-            bw = New BinaryReader(themefilestream)
-            readallbytes()
+            themereader = New BinaryReader(themefilestream)
+            readheader()
             themefilestream.Read(themetotalbytes, 0, themefilestream.Length)
 
             ' Arrays get count+1 slots because getstrings, getdirectories and getreghives fill slots 1
@@ -585,7 +585,7 @@ Partial Public Class Form1
             ReDim themeimages(filecount)
             ReDim regkeys(keycount)
             ReDim regvalues(keycount)
-            ReDim themehhives(hivecount)
+            ReDim themehives(hivecount)
             ReDim themestrings(stringcount)
 
             Dim themeapplicationname As String = readbytesSTRINGfromfile(appnameoffset, appnamelength)
@@ -648,10 +648,10 @@ Partial Public Class Form1
         themefilestream.Position = stringoffset
         For I = 1 To stringcount
 
-            Dim stringnumber As Short = bw.ReadInt16
-            Dim lenofnextstring As Short = bw.ReadInt16
+            Dim stringnumber As Short = themereader.ReadInt16
+            Dim lenofnextstring As Short = themereader.ReadInt16
 
-            Dim bytes() As Byte = bw.ReadBytes(lenofnextstring)
+            Dim bytes() As Byte = themereader.ReadBytes(lenofnextstring)
             Dim myname As String = bytetostring(bytes)
             myname = myname.Trim
             ' The string is stored by loop position; stringnumber is read only to advance the
@@ -668,9 +668,9 @@ Partial Public Class Form1
         For I = 1 To dircount
 
             Dim myname As String
-            Dim directorynumber As Short = bw.ReadInt16
-            Dim lenofdirnumbers As Short = bw.ReadInt16
-            Dim diroffsets() As Byte = bw.ReadBytes(lenofdirnumbers)
+            Dim directorynumber As Short = themereader.ReadInt16
+            Dim lenofdirnumbers As Short = themereader.ReadInt16
+            Dim diroffsets() As Byte = themereader.ReadBytes(lenofdirnumbers)
 
             myname = ""
             ' Each byte is an index into themestrings, and the names are joined with no separator.
@@ -701,11 +701,11 @@ Partial Public Class Form1
         For I = 1 To hivecount
 
             Dim myname As String
-            Dim hiveindexnumber As Short = bw.ReadInt16
-            Dim parenthiveindexnumber As Short = bw.ReadInt16
-            Dim lenofroottextoffset As Short = bw.ReadInt16
-            Dim lenofhivenumbers As Short = bw.ReadInt16
-            Dim hiveoffsets() As Byte = bw.ReadBytes(lenofhivenumbers)
+            Dim hiveindexnumber As Short = themereader.ReadInt16
+            Dim parenthiveindexnumber As Short = themereader.ReadInt16
+            Dim lenofroottextoffset As Short = themereader.ReadInt16
+            Dim lenofhivenumbers As Short = themereader.ReadInt16
+            Dim hiveoffsets() As Byte = themereader.ReadBytes(lenofhivenumbers)
 
             myname = ""
             For Each mybyte In hiveoffsets
@@ -718,7 +718,7 @@ Partial Public Class Form1
 
 
             myname = myname.Trim
-            themehhives(I) = myname
+            themehives(I) = myname
 
         Next
 
@@ -726,7 +726,7 @@ Partial Public Class Form1
 
     Private Sub rbsquare_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbsquare.CheckedChanged
         If rbsquare.Checked Then
-            currentview = Form1.viewmode.square
+            currentview = viewmode.square
             If deviceshowing = False Then
                 selecttheme()
             Else

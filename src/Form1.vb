@@ -79,7 +79,7 @@ Partial Public Class Form1
     Dim drawn As Boolean
     Dim colorcollection(19) As Color
     Dim datapath As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath, Path.GetRandomFileName)).FullName
-    Dim mtext As New Font("Tahoma", 8.25!)
+    Dim todayfont As New Font("Tahoma", 8.25!)
     Dim lastbrowsed As String
     Dim topbar As Rectangle
     Dim bottombar As Rectangle
@@ -150,7 +150,7 @@ Partial Public Class Form1
     Dim themeimages() As String
     Dim regkeys() As String
     Dim regvalues() As Object
-    Dim themehhives() As String
+    Dim themehives() As String
     Dim themestrings() As String
     Dim dirstrings() As String
     ''' <summary>
@@ -169,7 +169,7 @@ Partial Public Class Form1
     Dim hivesoffset As Integer
     Dim keysoffset As Integer
     Dim linksoffset As Integer
-    Dim bw As System.IO.BinaryReader
+    Dim themereader As System.IO.BinaryReader
     ''' <summary>
     ''' The name offset and length are Shorts too, so neither can exceed 32,767.
     ''' </summary>

@@ -1,9 +1,9 @@
 Imports System.Threading
 
 Public Class copythemes
-    Dim t As New Thread(AddressOf Me.copythemesthread)
+    Dim copythread As New Thread(AddressOf Me.copythemesthread)
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        If t.IsAlive Then
+        If copythread.IsAlive Then
         Else
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
@@ -24,16 +24,16 @@ Public Class copythemes
     End Sub
 
     Private Sub copythemes_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        t.Abort()
+        copythread.Abort()
     End Sub
 
     Private Sub copythemes_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Cancel_Button.Tag = ""
         Cancel_Button.Text = "Cancel"
         ' A Thread can be started only once, so each time the dialog loads it gets a new one.
-        t = New Thread(AddressOf Me.copythemesthread)
+        copythread = New Thread(AddressOf Me.copythemesthread)
         If myrapi.DevicePresent = True Then
-            t.Start()
+            copythread.Start()
         Else
             Me.Close()
         End If
@@ -49,7 +49,7 @@ Public Class copythemes
                   End Sub)
         For Each xfile As String In themestocopy
             If Cancel_Button.Tag = "Cancelled" Then
-                t.Abort()
+                copythread.Abort()
             Else
                 Me.Invoke(Sub()
                               Me.Refresh()
