@@ -89,26 +89,26 @@ Partial Public Class Form1
         Dim lightercolor As Color = getLighterColor(wm5col)
 
         ' colorcollection must already hold at least 20 entries.
-        colorcollection(0) = Color.White
-        colorcollection(1) = wm5col
-        colorcollection(2) = wm5col
-        colorcollection(3) = Color.White
-        colorcollection(4) = lightercolor
-        colorcollection(6) = darkercolor
-        colorcollection(5) = Color.White
-        colorcollection(7) = Color.White
-        colorcollection(8) = wm5col
-        colorcollection(9) = Color.White
-        colorcollection(10) = darkercolor
-        colorcollection(12) = Color.White
-        colorcollection(13) = wm5col
-        colorcollection(14) = getverylight(wm5col)
-        colorcollection(15) = Color.White
-        colorcollection(18) = lightercolor
-        colorcollection(19) = wm5col
-        colorcollection(6) = getdarkercolor(wm5col)
-        colorcollection(16) = wm5col
-        colorcollection(17) = wm5col
+        colorcollection(cols.todayscreentext) = Color.White
+        colorcollection(cols.todaylines) = wm5col
+        colorcollection(cols.todayhighlighteditem) = wm5col
+        colorcollection(cols.todayhighlightedtext) = Color.White
+        colorcollection(cols.okbutton) = lightercolor
+        colorcollection(cols.bottombarhighlightedtext) = darkercolor
+        colorcollection(cols.bottombartext) = Color.White
+        colorcollection(cols.startmenutext) = Color.White
+        colorcollection(cols.selecteditems) = wm5col
+        colorcollection(cols.selecteditemstext) = Color.White
+        colorcollection(cols.menutextandSMlines) = darkercolor
+        colorcollection(cols.Alerttext) = Color.White
+        colorcollection(cols.tapholddots) = wm5col
+        colorcollection(cols.listr) = getverylight(wm5col)
+        colorcollection(cols.listl) = Color.White
+        colorcollection(cols.alertleft) = lightercolor
+        colorcollection(cols.alertright) = wm5col
+        colorcollection(cols.bottombarhighlightedtext) = getdarkercolor(wm5col)
+        colorcollection(cols.solidtopbar) = wm5col
+        colorcollection(cols.solidbottombar) = wm5col
 
     End Sub
     ''' <summary>

@@ -293,74 +293,74 @@ Partial Public Class Form1
         ' Defaults are applied first so that each colour found in the theme below overrides its
         ' slot.
         applydefaultcolors(wm5color)
-        If Not getregval("4") = Nothing Then colorcollection(0) = getregval("4")
-        If Not getregval("39") = Nothing Then colorcollection(7) = getregval("39")
-        If Not getregval("7") = Nothing Then colorcollection(16) = getregval("7")
-        If Not getregval("40") = Nothing Then colorcollection(13) = getregval("40")
-        If Not getregval("6") = Nothing Then colorcollection(1) = getregval("6")
-        If Not getregval("34") = Nothing Then colorcollection(2) = getregval("34")
-        If Not getregval("35") = Nothing Then colorcollection(3) = getregval("35")
-        If Not getregval("13") = Nothing Then colorcollection(18) = getregval("13")
-        If Not getregval("14") = Nothing Then colorcollection(19) = getregval("14")
-        If Not getregval("27") = Nothing Then colorcollection(12) = getregval("27")
-        If Not getregval("15") = Nothing Then colorcollection(15) = getregval("15")
-        If Not getregval("16") = Nothing Then colorcollection(14) = getregval("16")
+        If Not getregval("4") = Nothing Then colorcollection(cols.todayscreentext) = getregval("4")
+        If Not getregval("39") = Nothing Then colorcollection(cols.startmenutext) = getregval("39")
+        If Not getregval("7") = Nothing Then colorcollection(cols.solidtopbar) = getregval("7")
+        If Not getregval("40") = Nothing Then colorcollection(cols.tapholddots) = getregval("40")
+        If Not getregval("6") = Nothing Then colorcollection(cols.todaylines) = getregval("6")
+        If Not getregval("34") = Nothing Then colorcollection(cols.todayhighlighteditem) = getregval("34")
+        If Not getregval("35") = Nothing Then colorcollection(cols.todayhighlightedtext) = getregval("35")
+        If Not getregval("13") = Nothing Then colorcollection(cols.alertleft) = getregval("13")
+        If Not getregval("14") = Nothing Then colorcollection(cols.alertright) = getregval("14")
+        If Not getregval("27") = Nothing Then colorcollection(cols.Alerttext) = getregval("27")
+        If Not getregval("15") = Nothing Then colorcollection(cols.listl) = getregval("15")
+        If Not getregval("16") = Nothing Then colorcollection(cols.listr) = getregval("16")
 
         Dim usesdefaults As Boolean = True
 
 
         If Not getregval("Color_CommandBarText") = Nothing Then
-            colorcollection(5) = getregval("Color_CommandBarText")
+            colorcollection(cols.bottombartext) = getregval("Color_CommandBarText")
             usesdefaults = False
         End If
 
 
         If Not getregval("Color_CommandBarText_Highlight") = Nothing Then
-            colorcollection(6) = getregval("Color_CommandBarText_Highlight")
+            colorcollection(cols.bottombarhighlightedtext) = getregval("Color_CommandBarText_Highlight")
             usesdefaults = False
         End If
 
         If Not getregval("Color_SoftKeyFlat") = Nothing Then
             gradientbottom = False
-            colorcollection(17) = getregval("Color_SoftKeyFlat")
-            ' When both keys exist the Center key wins for slot 17, whereas for slot 16 below the
-            ' plain Color_TitleFlat key wins.
-            If Not getregval("Color_SoftKeyFlatCenter") = Nothing Then colorcollection(17) = getregval("Color_SoftKeyFlatCenter")
+            colorcollection(cols.solidbottombar) = getregval("Color_SoftKeyFlat")
+            ' When both keys exist the Center key wins for solidbottombar, whereas for solidtopbar
+            ' below the plain Color_TitleFlat key wins.
+            If Not getregval("Color_SoftKeyFlatCenter") = Nothing Then colorcollection(cols.solidbottombar) = getregval("Color_SoftKeyFlatCenter")
             usesdefaults = False
         Else
             ' Without a flat key the slot takes the base colour and the gradient flag is set, so
-            ' slots 16 and 17 are assigned on every call.
-            colorcollection(17) = wm5color
+            ' solidtopbar and solidbottombar are assigned on every call.
+            colorcollection(cols.solidbottombar) = wm5color
             gradientbottom = True
         End If
 
         If Not getregval("Color_TitleFlatCenter") = Nothing OrElse Not getregval("Color_TitleFlat") = Nothing Then
             gradienttop = False
-            colorcollection(16) = getregval("Color_TitleFlatCenter")
-            If Not getregval("Color_TitleFlat") = Nothing Then colorcollection(16) = getregval("Color_TitleFlat")
+            colorcollection(cols.solidtopbar) = getregval("Color_TitleFlatCenter")
+            If Not getregval("Color_TitleFlat") = Nothing Then colorcollection(cols.solidtopbar) = getregval("Color_TitleFlat")
             usesdefaults = False
         Else
-            colorcollection(16) = wm5color
+            colorcollection(cols.solidtopbar) = wm5color
             gradienttop = True
         End If
 
         If Not getregval("Color_Highlight") = Nothing Then
-            colorcollection(8) = getregval("Color_Highlight")
+            colorcollection(cols.selecteditems) = getregval("Color_Highlight")
             usesdefaults = False
         End If
 
         If Not getregval("Color_HighlightText") = Nothing Then
-            colorcollection(9) = getregval("Color_HighlightText")
+            colorcollection(cols.selecteditemstext) = getregval("Color_HighlightText")
             usesdefaults = False
         End If
 
         If Not getregval("Color_MenuText") = Nothing Then
-            colorcollection(10) = getregval("Color_MenuText")
+            colorcollection(cols.menutextandSMlines) = getregval("Color_MenuText")
             usesdefaults = False
         End If
 
         If Not getregval("Color_TitleFlatDoneBtn") = Nothing Then
-            colorcollection(4) = getregval("Color_TitleFlatDoneBtn")
+            colorcollection(cols.okbutton) = getregval("Color_TitleFlatDoneBtn")
             usesdefaults = False
         End If
 

@@ -213,8 +213,8 @@ Partial Public Class Form1
         SaveSetting("Theme Organizer 3", "Settings", "themeoverwrite", CStr(StartUpTest.themeoverwrite))
     End Sub
     Public Sub resetcols()
-        colorcollection(1) = Color.Black
-        colorcollection(0) = Color.Black
+        colorcollection(cols.todaylines) = Color.Black
+        colorcollection(cols.todayscreentext) = Color.Black
         ' Refresh forces the preview to repaint with the reset colours.
         pbtheme.Refresh()
     End Sub
