@@ -3,7 +3,7 @@ Imports System.Drawing.Imaging
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-#Region "Variables Form 1"
+#Region "Hue Table"
     ''' <summary>
     ''' Fills mycolors with colour strings whose order is the order of the calls below. The cycle
     ''' runs red to yellow, green, cyan, blue and magenta, then falls back toward red. In each leg

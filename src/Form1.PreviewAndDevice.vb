@@ -689,7 +689,7 @@ MessageBoxDefaultButton.Button2)
         Catch ex As Exception
         End Try
     End Sub
-    Public Function removeoldwallpaper(ByVal removewallpapers As Boolean, ByVal removestartpapers As Boolean) As Boolean
+    Public Sub removeoldwallpaper(ByVal removewallpapers As Boolean, ByVal removestartpapers As Boolean)
         'removes old wallpapers
         Try
             Dim tiles As FileList
@@ -714,7 +714,7 @@ MessageBoxDefaultButton.Button2)
             Next
         Catch ex As Exception
         End Try
-    End Function
+    End Sub
     Private Sub rbl_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbl.CheckedChanged
         ' CheckedChanged fires for both buttons on a switch. Only the one that became checked
         ' refreshes the preview.

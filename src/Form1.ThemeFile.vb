@@ -168,11 +168,9 @@ Partial Public Class Form1
         Return Color.FromArgb(r, g, b)
     End Function
 
-    Public Function readthemefiles() As String
+    Public Sub readthemefiles()
 
         themefilestream.Position = filesoffset
-
-        Dim filenames As String
 
         For I = 1 To filecount
 
@@ -192,9 +190,7 @@ Partial Public Class Form1
 
         Next
 
-        Return filenames
-
-    End Function
+    End Sub
    
     Public Function readbytesSTRINGfromfile(ByVal byteoffset As Integer, ByVal bytelength As Integer) As String
         ' On any error the function returns Nothing.
@@ -265,7 +261,7 @@ Partial Public Class Form1
 
 
 
-    Public Function extractcolors() As Boolean
+    Public Sub extractcolors()
 
         ' The black-bars option outside wm6_5 takes precedence over any BaseHue in the theme.
         If chsetblackbars.Checked AndAlso Not currentos = osmode.wm6_5 Then
@@ -366,9 +362,9 @@ Partial Public Class Form1
 
         colorsloaded = True
 
-    End Function
+    End Sub
 
-    Public Function readregkeys() As String
+    Public Sub readregkeys()
 
         ' This is declared outside the loop, so a record whose type bytes match none of the four
         ' patterns keeps the previous record's type.
@@ -454,7 +450,7 @@ Partial Public Class Form1
         End Try
 
 
-    End Function
+    End Sub
 
     Public Function bytetostring(ByVal ba() As Byte) As String
         Dim strbu As New StringBuilder

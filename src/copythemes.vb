@@ -42,7 +42,7 @@ Public Class copythemes
     ''' Runs on the copy thread; every change to the dialog's controls is handed to the dialog's
     ''' own thread through Invoke.
     ''' </summary>
-    Function copythemesthread() As Boolean
+    Sub copythemesthread()
         Me.Invoke(Sub()
                       pb1.Maximum = themestocopy.Count
                       pb1.Value = 0
@@ -110,5 +110,5 @@ Public Class copythemes
                           Label1.Text &= " - Error copying " & pb1.Maximum - pb1.Value & " Themes!)"
                       End If
                   End Sub)
-    End Function
+    End Sub
 End Class

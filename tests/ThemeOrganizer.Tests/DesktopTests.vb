@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Theme_Organizer
 
 ''' <summary>
-''' The desktop jobs, each run from the main window on folders of sample themes.
+''' The desktop actions, each run from the main window on folders of sample themes.
 ''' </summary>
 Public Class DesktopTests
     Implements IDisposable

@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Theme_Organizer
 
 ''' <summary>
-''' The device jobs, each run from the main window on a device folder laid out by Samples.Device.
+''' The device actions, each run from the main window on a device folder laid out by Samples.Device.
 ''' </summary>
 Public Class DeviceTests
     Implements IDisposable
