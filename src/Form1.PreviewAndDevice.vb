@@ -692,13 +692,13 @@ MessageBoxDefaultButton.Button2)
     Public Sub removeoldwallpaper(ByVal removewallpapers As Boolean, ByVal removestartpapers As Boolean)
         'removes old wallpapers
         Try
-            Dim tiles As FileList
+            Dim windowsfiles As FileList
             Dim file As FileInformation
-            tiles = myrapi.EnumFiles("Windows\*.***")
+            windowsfiles = myrapi.EnumFiles("Windows\*.***")
             ' Prefixes are compared case-insensitively. Attributes are reset to Normal before each
             ' delete because a read-only file cannot be deleted. Any error stops the scan where it
             ' is.
-            For Each file In tiles
+            For Each file In windowsfiles
                 If removewallpapers = True Then
                     If UCase(file.FileName).StartsWith(UCase("tdywater")) Then
                         myrapi.SetDeviceFileAttributes("\Windows\" & file.FileName, RAPIFileAttributes.Normal)
